@@ -1,0 +1,866 @@
+Imports System.IO.Ports
+Imports System.Windows.Forms
+Imports System.ComponentModel
+Imports System.Security
+Imports System.Security.Cryptography
+Imports Newtonsoft.Json.Linq
+Imports System.Linq
+Imports MySql.Data.MySqlClient
+
+
+Partial Public Class mainForm
+    Inherits System.Windows.Forms.Form
+
+    'SQL 문자열 값 이스케이프
+    Private Function sqlValue(ByVal value As String) As String
+        ' Null becomes an empty string before escaping. The result is only fit for use inside a
+        ' single-quoted SQL literal, which is how every query here uses it.
+        Return MySqlHelper.EscapeString(If(value, String.Empty))
+    End Function
+
+    '세트 구성 부품 확인
+    Private Function serialSearch() As Boolean
+        '모델 정보 확인
+        If CDbl(modelNum) = 1 Or CDbl(modelNum) = 2 Or CDbl(modelNum) = 4 Then
+            '제품이 세트 일 경우
+            If CDbl(typeNum) = 0 Then
+                '세트 코드에 대한 부품 검색
+                DBCmd = "SELECT FaceCart_SN,EyeCart_SN FROM " & mySQLAddress.applyProdDB & " WHERE Product_SN = '" & sqlValue(playCode) & "'"
+                If mySQLModule.DBQueryReader(DBCmd) <> 0 Then
+                    ' Exactly two values means exactly one row of the two cart columns. More
+                    ' values mean the product code is registered more than once.
+                    If sqlDataQuery.Length = 2 Then
+                        setInfo(0) = playCode
+                        setInfo(1) = sqlDataQuery(0)
+                        setInfo(2) = sqlDataQuery(1)
+                    Else
+                        errorOut("등록오류")
+                        errorGen("제품의 중복 번호가 존재합니다. 번호를 확인하여 주십시오.")
+                        Return False
+                    End If
+                Else
+                    errorOut("등록오류")
+                    errorGen("제품의 정보 입력 데이터가 존재하지 않습니다. 정보입력을 진행하여 주십시오.")
+                    Return False
+                End If
+            ElseIf CDbl(typeNum) = 1 Then
+                '제품이 페이스 일 경우
+                setInfo(0) = playCode
+                ' The text "NULL" marks an unused slot. shotSearch treats the product as a set
+                ' only when slots 0 to 2 all differ from "NULL".
+                setInfo(1) = "NULL"
+                setInfo(2) = "NULL"
+            ElseIf CDbl(typeNum) = 2 Then
+                '제품이 아이 일 경우
+                setInfo(0) = "NULL"
+                setInfo(1) = playCode
+                setInfo(2) = "NULL"
+            Else
+                ' Type numbers above 2 put the code in slot 2, the same slot as the eye part.
+                setInfo(0) = "NULL"
+                setInfo(1) = "NULL"
+                setInfo(2) = playCode
+            End If
+        Else
+            '제품이 바디 일 경우
+            setInfo(0) = playCode
+            setInfo(1) = "NULL"
+            setInfo(2) = "NULL"
+        End If
+        Return True
+    End Function
+
+    '제품 샷 수 정보 확인
+    Private Function shotSearch(ByVal type As Short) As Boolean
+        ' type selects setInfo slot 0 to 2, and the result goes to slot type + 3.
+        Dim returnData As String
+        '제품 샷 수 검색
+        If setInfo(0) <> "NULL" And setInfo(1) <> "NULL" And setInfo(2) <> "NULL" Then
+            '세트일 때
+            If type = 0 Then
+                '디바이스
+                DBCmd = "SELECT FW_VER FROM " & mySQLAddress.applyDivDB & " WHERE Product_SN = '" & sqlValue(setInfo(type)) & "'"
+            Else
+                '카트리지
+                DBCmd = "SELECT Ct_Max_ShotCnt FROM " & mySQLAddress.applyCartDB & " WHERE Product_SN = '" & sqlValue(setInfo(type)) & "'"
+            End If
+        Else
+            '세트가 아닐 때
+            If TDUseCompare Then
+                'TD 사용
+                DBCmd = "SELECT Ct_Max_ShotCnt FROM " & mySQLAddress.applyCartDB & " WHERE Product_SN = '" & sqlValue(setInfo(type)) & "'"
+            Else
+                'TD 미사용
+                DBCmd = "SELECT COUNT(Number) FROM " & mySQLAddress.applyNonTDDB & " WHERE Product_SN = '" & sqlValue(setInfo(type)) & "'"
+            End If
+        End If
+
+        returnData = mySQLModule.DBQueryScalar(DBCmd)
+
+        ' The text "False" is how DBQueryScalar's result is read as no data found.
+        If returnData = "False" Then
+            errorOut("등록오류")
+            errorGen("샷 수에 대한 데이터가 존재하지 않습니다.")
+            Return False
+        End If
+
+        If TDUseCompare = False Then
+            ' Without TD the query is a row count. Any match is stored as 0 shots, and no match is
+            ' an error.
+            If returnData > 0 Then
+                returnData = 0
+            Else
+                errorOut("등록오류")
+                errorGen("시리얼 번호에 대한 데이터가 존재하지 않습니다.")
+                Return False
+            End If
+        End If
+
+        Select Case type
+            Case 0
+                setInfo(3) = returnData
+            Case 1
+                setInfo(4) = returnData
+            Case 2
+                setInfo(5) = returnData
+            ' Types beyond 2 only reach this branch after the query has already run.
+            Case Else
+                errorOut("등록오류")
+                errorGen("처리 과정에서 오류가 발생하였습니다.")
+                Return False
+        End Select
+
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Returns True on failure and False on success, matching how ListSetting treats the other
+    ''' checks.
+    ''' </summary>
+    Private Function prodCodeSearch() As Boolean
+        Try
+            '모델 번호에 대한 데이터 설정
+            If modelNum = Nothing Or typeNum = Nothing Then
+                errorOut("등록오류")
+                errorGen("해당 시리얼 번호의 모델과 타입을 알 수 없습니다.")
+                Return True
+            End If
+            Dim cnt As Integer = 0
+            Dim dataLeng As Integer = 0
+            ' The 11th character of the code must be a digit. A shorter code or a non-digit makes
+            ' the conversion throw, which the Catch reports as a list error.
+            Dim colorNum As Short = CType(Mid(playCode, 11, 1), Short)
+            DBCmd = "SELECT ItemCode,ProdCode,FaceShot,EyeShot FROM " & mySQLAddress.applyPlistDB & " WHERE ModelNum = '" & sqlValue(modelNum) & "' AND TypeNum = '" & sqlValue(typeNum) & "' AND ColorNum = '" & colorNum & "'"
+
+            If mySQLModule.DBQueryReader(DBCmd) <> 0 Then
+                dataLeng = sqlDataQuery.Length
+                ' Four columns per row, stored as ScanArray(column, row). For example, 8 values
+                ' give 2 rows, indices 0 to 1.
+                ReDim ScanArray(0 To 3, 0 To (dataLeng / 4) - 1)
+
+                For i = 0 To (dataLeng / 4) - 1
+                    For j = 0 To 3
+                        ScanArray(j, i) = sqlDataQuery(cnt)
+                        cnt += 1
+                    Next
+                Next
+
+                Return False
+            Else
+                errorOut("등록오류")
+                errorGen("해당 품목에 대한 데이터가 존재하지 않습니다. 바코드를 확인하여 주십시오.")
+            End If
+            Return True
+
+        Catch ex As Exception
+            errorOut("등록오류")
+            errorGen("제품 리스트를 설정하는 과정에서 오류가 발생하였습니다.")
+            Return True
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Returns True on success, the opposite of the other checks here. mesDateSet and mesParsing
+    ''' both return True on failure, hence the inverted tests.
+    ''' </summary>
+    Private Function mesRunning() As Boolean
+        Dim orderURL As String
+        Dim parseResult As Boolean
+
+        If mesDateSet() Then
+            errorOut("등록오류")
+            errorGen("MES 형식과 맞지 않는 코드 번호 입니다.")
+            Return False
+        End If
+
+        ' The window runs from the code's date to the next day, with the dates in the text form
+        ' VB's conversion produces.
+        orderURL = "createdAtFrom=" & CType(mesDate, String) & "&" & "createdAtTo=" & CType(mesDate.AddDays(1), String)
+
+        Dim apiResultJson As String = mesAPIMoudule.apiRequest_GET(apiItemOutURL, orderURL)
+
+        ' "-1" is the request's failure value, not JSON, so it is checked before parsing.
+        If apiResultJson = "-1" Then
+            errorOut("등록오류")
+            errorGen("등록된 데이터가 존재하지 않습니다.")
+            Return False
+        End If
+
+        parseResult = mesParsing(apiResultJson)
+
+        If parseResult Then
+            Return False
+        End If
+
+        mesShotSearch()
+
+        Return True
+    End Function
+
+    Private Function mesDateSet() As Boolean
+        Dim dateCount As String = playCode
+
+        If UBound(Split(dateCount, codeState(1))) > 0 Then
+            If UBound(Split(dateCount, "-")) > 0 Then
+                ' The length assumes the MES identifier starts at position 1. For example, a
+                ' 2-character identifier and "-" at position 9 give 9 - 2 - 1 = 6 characters from
+                ' position 3.
+                Dim yearNum As String = Mid(dateCount, InStr(dateCount, codeState(1)) + codeState(1).Length, InStr(dateCount, "-") - codeState(1).Length - 1)
+                ' Only six digits read as YYMMDD are accepted, and "20" is prefixed to the year.
+                ' Digits that are not a date make Convert.ToDateTime throw, and this method does
+                ' not catch it.
+                If yearNum.Length = 6 Then
+                    yearNum = 20 & Mid(yearNum, 1, 2) & "-" & Mid(yearNum, 3, 2) & "-" & Mid(yearNum, 5, 2)
+                    mesDate = Convert.ToDateTime(yearNum)
+                    Return False
+                End If
+            End If
+        End If
+
+        Return True
+    End Function
+
+    Private Sub mesShotSearch()
+        ' Items with no product-list entry get 0 shots here, unlike the -1 that PKCodeSearch uses.
+        For i As Integer = 0 To prodArray.GetLength(1) - 1
+            DBCmd = "SELECT FaceShot,EyeShot FROM " & mySQLAddress.applyPlistDB & " WHERE ItemCode = '" & sqlValue(prodArray(0, i)) & "'"
+
+            If mySQLModule.DBQueryReader(DBCmd) <> 0 Then
+                prodArray(3, i) = sqlDataQuery(0)
+                prodArray(4, i) = sqlDataQuery(1)
+            Else
+                prodArray(3, i) = 0
+                prodArray(4, i) = 0
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Returns True on failure. Matching order rows become columns of prodArray. Row 0 is the item
+    ''' code, 1 the name, 2 the expected count, 5 and 6 are reset, and 10 is the order-detail ID.
+    ''' </summary>
+    Private Function mesParsing(ByVal pData As String) As Boolean
+        Try
+            Dim Jobj As JObject
+            Dim Jobj2 As JObject
+            Dim Jobj3 As JObject
+
+            Dim Jobj_Array As JArray
+
+            Dim tmpData As String
+            Dim tmp2Data As String
+            Dim tmp3Data As String
+
+            Dim pListCount As Short = 0
+            Dim dataErr As Boolean = False
+
+            ' Starts with one empty column. If every row is canceled or has no detail, no error is
+            ' raised and this empty column remains.
+            ReDim prodArray(0 To 10, 0)
+            ReDim apiData(0 To 8)
+
+            Jobj = JObject.Parse(pData)
+            ' apiCommand(6) ("code") is reused as the response status key, the order-sheet code,
+            ' the partner code and the item code.
+            pData = Jobj.SelectToken(apiCommand(6)).ToString
+
+            If pData <> "SUCCESS" Then
+                errorOut("등록오류")
+                errorGen("Data를 불러오는데 실패하였습니다.")
+                Return True
+            End If
+
+            pData = Jobj.SelectToken(apiCommand(0)).ToString
+            Jobj = JObject.Parse(pData)
+            pData = Jobj.SelectToken(apiCommand(1)).ToString
+
+            If pData = "[]" Then
+                errorOut("MES오류")
+                errorGen("MES에 존재하지 않은 데이터입니다.")
+                Return True
+            End If
+
+            Jobj_Array = JArray.Parse(pData)
+
+            For apiArrayCount As Integer = 0 To Jobj_Array.Count - 1
+                tmpData = Jobj_Array(apiArrayCount)(apiCommand(8)).ToString '상세품목 데이터를 가져옴
+
+                '취소상태가 아닐 경우
+                If (Jobj_Array(apiArrayCount)(apiCommand(17)).ToString) <> "canceled" Then
+
+                    ' A JSON null reads as empty text, and Nothing equals "" in VB string
+                    ' comparison, so rows without a detail are skipped.
+                    If tmpData <> Nothing Then '상세품목이 null이 아니면
+                        Jobj = JObject.Parse(tmpData)
+                        tmpData = Jobj.SelectToken(apiCommand(9)).ToString '주문서 데이터를 가져옴
+                        Jobj = JObject.Parse(tmpData)
+                        pData = Jobj.SelectToken(apiCommand(6)).ToString '주문서코드를 가져옴
+
+                        '현재 스캔한 코드에 대한 주문서 코드와 같은 데이터일 경우
+                        If playCode = pData Then
+                            '주문서코드가 같으면 우선 배열 갯수 증가
+                            ReDim Preserve prodArray(0 To 10, 0 To pListCount)
+                            '주문상세 고유 ID + 상세품목정보API 정보 설정
+                            prodArray(10, pListCount) = Jobj_Array(apiArrayCount)(apiCommand(2)).ToString   '주문상세 고유 ID
+                            ' Header fields in apiData are overwritten by each matching row, so
+                            ' the last matching row's values remain.
+                            apiData(7) = Jobj_Array(apiArrayCount)(apiCommand(15)).ToString                      '요청사항
+                            apiData(3) = Jobj.SelectToken(apiCommand(10)).ToString          '거래처 ID
+                            apiData(4) = Jobj.SelectToken(apiCommand(11)).ToString          '수령주체 이름
+                            apiData(5) = Jobj.SelectToken(apiCommand(12)).ToString          '수령주체 휴대폰
+                            apiData(6) = Jobj.SelectToken(apiCommand(13)).ToString          '배송주소 우편번호
+                            apiData(8) = Jobj.SelectToken(apiCommand(14)).ToString          '배송주소
+                            prodArray(2, pListCount) = Jobj_Array(apiArrayCount)(apiCommand(3)).ToString    '출고예정수량 설정
+                            apiData(0) = Jobj_Array(apiArrayCount)(apiCommand(4)).ToString  '주문예정일시
+                            tmp3Data = Jobj_Array(apiArrayCount)(apiCommand(5)).ToString   '거래처
+
+                            If tmp3Data <> Nothing Then '거래처 => code name
+                                Jobj3 = JObject.Parse(tmp3Data)
+                                apiData(1) = Jobj3.SelectToken(apiCommand(6)).ToString
+                                apiData(2) = Jobj3.SelectToken(apiCommand(7)).ToString
+                            Else
+                                apiData(1) = String.Empty
+                                apiData(2) = String.Empty
+                            End If
+
+                            tmp2Data = Jobj_Array(apiArrayCount)(apiCommand(16)).ToString '제품 리스트 데이터를 가져옴
+                            If tmp2Data <> Nothing Then '제품리스트가 null이 아니면
+                                Jobj2 = JObject.Parse(tmp2Data)
+                                prodArray(0, pListCount) = Jobj2.SelectToken(apiCommand(6)).ToString  '제품 코드 설정
+                                prodArray(1, pListCount) = Jobj2.SelectToken(apiCommand(7)).ToString  '제품 명칭 설정
+                            Else
+                                errorOut("등록오류")
+                                errorGen("등록 데이터 중 제품이 등록되어 있지 않는 항목이 존재합니다.")
+                                Return True
+                            End If
+
+                            '부가정보 설정
+                            prodArray(5, pListCount) = 0
+                            prodArray(6, pListCount) = Nothing
+
+                            ' Expected counts add up across matching rows. The caller must reset
+                            ' nowFullCount first, because this method never does.
+                            nowFullCount += prodArray(2, pListCount)
+
+                            pListCount += 1 ' 증가
+                            dataErr = False
+
+                        Else
+                            '주문서코드가 다르면
+                            If prodArray(0, 0) = "" Then
+                                '리스트 배열 첫 번째 값이 공백이면 현재 스캔 주문서 코드가 존재 하지 않는 코드라 판단
+                                dataErr = True
+                            End If
+                        End If
+                    End If
+                End If
+            Next
+
+            If dataErr = True Then
+                errorOut("등록오류")
+                errorGen("등록된 코드 번호가 존재하지 않습니다. 번호를 확인하여 주십시오.")
+                Return True
+            End If
+
+            Return False
+        Catch ex As Exception
+            errorOut("등록오류")
+            errorGen("MES 데이터를 처리하는 도중 오류가 발생하였습니다." & vbNewLine & ex.Message)
+            Return True
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Returns True on failure. Every column must carry the same item code, which becomes the set
+    ''' code; SetIdCode keeps each column's order-detail ID from row 10.
+    ''' </summary>
+    Private Function PKCodeCheck() As Boolean
+        ReDim SetIdCode(0 To prodArray.GetLength(1) - 1)
+        For i As Integer = 0 To prodArray.GetLength(1) - 1
+
+            If i = 0 Then
+                SetPKCode = prodArray(0, i)
+            Else
+                If SetPKCode <> prodArray(0, i) Then
+                    errorGen("서로 다른 세트 코드가 존재합니다. 확인하여 주십시오." & vbNewLine)
+                    Return True
+                End If
+            End If
+            SetIdCode(i) = prodArray(10, i)
+
+        Next
+
+        gbProdList.Text = "■ 출고 조건 : " & SetPKCode
+
+        If RequestCount = 0 Then
+            Dim curIdx As Integer
+
+            curIdx = WorkNowState()
+
+            ' A progress index at or past the column count means every column is already done. For
+            ' example, 5 columns with curIdx 2 leave 3.
+            If curIdx >= prodArray.GetLength(1) Then
+                errorGen("이미 작업 완료된 코드입니다. 확인 바랍니다." & vbNewLine)
+                Return True
+            End If
+
+            txbRequest.ForeColor = Color.Black
+            txbRequest.BackColor = SystemColors.Window
+            RequestUpdate(prodArray.GetLength(1))
+
+            txbWork.ForeColor = Color.Black
+            txbWork.BackColor = SystemColors.Window
+            WorkUpdate(curIdx)
+
+            txbLeftOver.ForeColor = Color.Black
+            txbLeftOver.BackColor = SystemColors.Window
+            LeftOverUpdate(prodArray.GetLength(1) - curIdx)
+        End If
+        Return False
+    End Function
+
+    Private Function PKCodeSearch() As Boolean
+        ' The union supplies names from both the product and component lists. The left join gives
+        ' -1 shots where the item has no product-list entry, and the descending sort puts items
+        ' with shot data before those without.
+        DBCmd = "SELECT un.ItemCode,un.ItemName,pk.ProdCount,ifnull(pd.FaceShot,-1),ifnull(pd.EyeShot ,-1),un.ProdCode" & " " &
+                "FROM " & mySQLAddress.applyPKCodeDB & " AS pk" & " " &
+                "INNER JOIN" & " " &
+                "(SELECT ItemCode,ProdCode,ItemName FROM " & mySQLAddress.applyPlistDB & " UNION SELECT ItemCode,ProdCode,ItemName FROM " & mySQLAddress.applyClistDB & ") AS un" & " " &
+                "ON pk.ProdCode = un.ItemCode" & " " &
+                "LEFT JOIN " & mySQLAddress.applyPlistDB & " AS pd" & " " &
+                "ON pk.ProdCode = pd.ItemCode" &
+                " WHERE pk.PKCode = '" & sqlValue(SetPKCode) & "' ORDER BY ifnull(pd.FaceShot,-1) desc"
+
+        Dim pListCount As Integer
+
+        If DBQueryReader(DBCmd) <> 0 Then
+            pListCount = 0
+
+            ReDim prodArray(0 To 10, 0 To CType(sqlDataQuery.Length / 6 - 1, Integer))
+
+            For i As Integer = 0 To CType(sqlDataQuery.Length / 6 - 1, Integer)
+                For c As Integer = 0 To 5
+
+                    ' The sixth column (ProdCode) goes to row 9 so that rows 3 and 4 keep the shot
+                    ' values.
+                    If c = 5 Then
+                        prodArray(9, i) = sqlDataQuery(pListCount)
+                    Else
+                        prodArray(c, i) = sqlDataQuery(pListCount)
+                    End If
+
+                    pListCount += 1
+                Next
+
+                ' Only items with both face and eye shots known add to the device target.
+                If CDbl(prodArray(3, i)) <> -1 And CDbl(prodArray(4, i)) <> -1 Then
+                    targetDeviceCount += prodArray(2, i)
+                End If
+
+                nowFullCount += prodArray(2, i)
+            Next
+            Return False
+        Else
+            errorGen("해당 세트 코드에 대한 데이터가 존재하지 않습니다." & vbNewLine)
+            Return True
+        End If
+
+    End Function
+
+    Private Function ListSetting() As Boolean
+        Try
+
+            If StartSwitch Then
+
+                If rdbMode2.Checked = True And rdbNew.Checked = True Then
+                    ' These counters only accumulate with +=, so they must be zeroed before the
+                    ' search.
+                    nowFullCount = 0
+                    targetDeviceCount = 0
+                    nowDeviceCount = 0
+
+                    ' PKCodeCheck must run before PKCodeSearch. The search rebuilds prodArray and
+                    ' drops the row-10 order-detail IDs that PKCodeCheck copies into SetIdCode.
+                    If PKCodeCheck() Then
+                        Return True
+                    End If
+
+                    If PKCodeSearch() Then
+                        errorOut("등록오류")
+                        Return True
+                    End If
+
+                Else
+                    If setCodeParsing() = False Then
+                        Return True
+                    End If
+                End If
+
+            End If
+
+            Dim dataCnt As Integer = 0
+
+            ReDim txbArrayList(0 To prodArray.GetLength(1) - 1, 0 To 2)
+
+            stateTxbClear()
+
+            For pRow As Integer = 0 To prodArray.GetLength(1) - 1 '제품 갯수 만큼 실행
+                For CTCount = 0 To 2 'tx컨트롤 갯수만큼
+
+                    Dim dynamTB As New TextBox
+
+                    If pRow = 0 Then
+                        ' Rows are 60 px apart (50 px height plus a 10 px gap) starting at y = 5,
+                        ' so row 2 sits at y = 125.
+                        dataCnt = 5 '레이아웃 맞추기
+                    Else
+                        If CTCount = 0 Then
+                            dataCnt += 50 + 10
+                        End If
+                    End If
+
+                    ' The name is the prefix plus the row number. txbClearFunc finds and disposes
+                    ' each box by this name.
+                    dynamTB.Name = txbNameSelect(CTCount) & pRow
+                    pnProdList.Controls.Add(dynamTB)
+                    txbArrayList(pRow, CTCount) = dynamTB
+
+                    With dynamTB
+                        .Font = New Font("한컴 고딕", 28, FontStyle.Bold)
+                        .Size = New Size(prodInfoWidth(CTCount), 50)
+                        .Location = New Point(prodInfoRow(CTCount), dataCnt)
+
+                        If CTCount = 0 Or CTCount = 1 Then
+                            '이름 또는 코드
+                            .Text = prodArray(CTCount + 1, pRow)
+                        Else
+                            '카운트
+                            .Text = "0"
+                        End If
+
+                        .ReadOnly = True
+                    End With
+                    pnProdList.Refresh()
+
+                    Call txbColorReset(pRow, dynamTB)
+
+                Next
+
+                txbArrayList(pRow, 1).TextAlign = HorizontalAlignment.Center
+                txbArrayList(pRow, 2).TextAlign = HorizontalAlignment.Center
+
+            Next
+
+            orderCode = playCode
+            orderSwitch = True
+
+            If ckbPrinter.Checked = True Then
+                ReDim printSerial(0)
+            End If
+
+            Return False
+
+        Catch ex As Exception
+            errorOut("등록오류")
+            errorGen("리스트를 처리하는 도중 오류가 발생하였습니다." & vbNewLine & ex.Message)
+            Return True
+        End Try
+    End Function
+
+    Private Sub txbColorReset(ByVal row As Integer, ByVal setTb As TextBox)
+
+        If row Mod 2 = 0 Then
+            setTb.BackColor = Color.Moccasin
+        Else
+            setTb.BackColor = Color.Lavender
+        End If
+
+        setTb.Refresh()
+
+    End Sub
+
+    Private Sub apiBackupData()
+        If ckbAPIuse.Checked = True Then
+            ReDim apiArray(0 To prodArray.GetLength(0) - 1, 0 To prodArray.GetLength(1) - 1)
+            For i As Integer = 0 To prodArray.GetLength(1) - 1
+                For j As Integer = 0 To prodArray.GetLength(0) - 1
+                    apiArray(j, i) = prodArray(j, i)
+                    '패킹 코드 포장으로 디폴트 설정
+                    If j = 7 Then
+                        ' Items whose code contains setCodeSort default to packing (row 7 = 1).
+                        ' Other items keep whatever prodArray row 7 holds.
+                        If InStr(prodArray(0, i), setCodeSort) > 0 Then
+                            apiArray(j, i) = 1
+                        End If
+                    End If
+                Next
+            Next
+        End If
+    End Sub
+
+    Private Sub stateTxbClear()
+        Dim clearCheck As Boolean = False
+        ' This assumes the panel holds only the three text boxes per row that ListSetting adds.
+        Dim txbCount As Integer = pnProdList.Controls.Count / 3
+
+        If Not (txbCount = 0) Then
+            clearCheck = True
+        End If
+
+        If clearCheck = True Then
+            txbClearFunc(txbCount)
+        End If
+    End Sub
+
+    Private Sub txbClearFunc(ByVal txbCount As Integer)
+        For i As Integer = txbCount - 1 To 0 Step -1
+            pnProdList.Controls(txbNameSelect(0) & i).Dispose()
+            pnProdList.Controls(txbNameSelect(1) & i).Dispose()
+            pnProdList.Controls(txbNameSelect(2) & i).Dispose()
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' End stops the process at once, without raising the form's closing events.
+    ''' </summary>
+    Private Sub btnExit_Click(sender As Object, e As EventArgs)
+        End
+    End Sub
+
+    Private Sub btnLoginTest_Click(sender As Object, e As EventArgs)
+
+        If loginForm.loginUse = False Then
+            loginForm.loginMode = True
+            If loginForm.ShowDialog() = DialogResult.OK Then
+                ' After login in packing mode 1, the current list is cleared. The API checkbox
+                ' follows the login state in both directions.
+                If rdbMode2.Checked = False Then '포장모드(1)일 때 리스트 클리어
+                    Call stateFormSetting()
+                End If
+                ckbAPIuse.Checked = True
+            End If
+        Else
+            Call logOff()
+            ckbAPIuse.Checked = False
+        End If
+
+        txbProdSN.Focus()
+
+    End Sub
+
+    Private Sub logOff()
+        btnLoginTest.Text = "MES" & vbNewLine & "로그인"
+        loginForm.loginUse = False
+        userAccess = Nothing
+        lbMESid.Text = "OFF"
+    End Sub
+
+    Private Sub varDataSetting()
+
+        codeState(0) = txbIdenERP.Text
+        codeState(1) = txbIdenMES.Text
+
+        ' The index-to-key mapping must match the apiCommand indexes used in mesParsing.
+        apiCommand(0) = "data"
+        apiCommand(1) = "rows"
+        apiCommand(2) = "id"
+        apiCommand(3) = "expectedOutCount"
+        apiCommand(4) = "createdAt"
+        apiCommand(5) = "Partner"
+        apiCommand(6) = "code"
+        apiCommand(7) = "name"
+        apiCommand(8) = "OrderDetail"
+        apiCommand(9) = "OrderSheet"
+
+        apiCommand(10) = "customerId"
+        apiCommand(11) = "receiverName"
+        apiCommand(12) = "receiverPhoneNumber"
+        apiCommand(13) = "receiverZipCode"
+        apiCommand(15) = "description"
+        apiCommand(14) = "receiverAddress"
+        apiCommand(16) = "Item"
+        apiCommand(17) = "state"
+
+        itemCommand(0) = "code"
+        itemCommand(1) = "name"
+        itemCommand(2) = "expectedOutCount"
+
+        txbNameSelect(0) = "txbProdName"
+        txbNameSelect(1) = "txbProdCountB"
+        txbNameSelect(2) = "txbProdCountC"
+
+        prodInfoWidth(0) = 710
+        prodInfoWidth(1) = 110
+        prodInfoWidth(2) = 110
+
+        prodInfoRow(0) = 5
+        ' Each column starts just after the previous one: 5 + 710 + 3 = 718, then 718 + 110 = 828.
+        prodInfoRow(1) = 718
+        prodInfoRow(2) = 828
+
+        saveCommand(1) = "ComportConfig"
+        saveCommand(0) = "CheckConfig"
+        saveCommand(2) = "DivideConfig"
+        saveCommand(3) = "PrintConfig"
+        saveCommand(4) = "CountBackUp"
+
+        optionCkb(0) = ckbWeight
+        optionCkb(1) = chbUseBarcode
+        optionCkb(2) = ckbPrinter
+        optionCkb(3) = ckbAPIuse
+
+        optionTxb(0) = txbPCNum
+        optionTxb(1) = txbIdenERP
+        optionTxb(2) = txbIdenMES
+        optionTxb(3) = txbWeightPlus
+        optionTxb(4) = txbWeightMinus
+        optionTxb(5) = txbAutoCount
+
+        optionprint(0) = txbPrintName
+        optionprint(1) = txblabelAd
+        optionprint(2) = txbBarValue
+        optionprint(3) = txbtxtValue
+        optionprint(4) = txblaBro
+        optionprint(5) = txblaZeb
+
+        countDBCommand()
+
+    End Sub
+
+    Private Sub varClear()
+        ReDim prodArray(0 To 0, 0 To 0)
+        ReDim txbArrayList(0 To 0, 0 To 0)
+
+        playCode = Nothing
+        DBCmd = Nothing
+        orderSwitch = False
+
+        typeNum = Nothing
+        scanCode = Nothing
+        modelNum = Nothing
+        weightSum = 0
+
+        nowFullCount = 0
+        tgtFullCount = 0
+
+        playCode = Nothing
+        invoiceCode = Nothing
+
+        For i As Integer = 0 To 8
+            apiData(i) = Nothing
+        Next
+
+        For i As Integer = 0 To 8
+            setInfo(i) = Nothing
+        Next
+
+    End Sub
+
+    Private Sub startTxbResult()
+        txbResult.Text = "대기중"
+        txbResult.BackColor = Color.LemonChiffon
+
+        If rdbMode1.Checked Then
+            txbPacking.Text = "패킹 코드"
+            txbPacking.BackColor = Color.Azure
+        End If
+
+    End Sub
+
+    Private Sub successGen(ByVal outText As String)
+        txbResult.Text = outText
+        txbResult.BackColor = Color.Green
+    End Sub
+
+    Private Sub btnReset_Click(sender As Object, e As EventArgs)
+        Call resetPlay()
+    End Sub
+
+    Private Sub resetPlay()
+        resetFunc()
+
+        ' Only in this mode with the main panel showing is the saved packing key replayed after
+        ' the clear.
+        If modeSwitch = True And pnMain.Visible Then
+            packingReset()
+        End If
+
+        txbResult.Text = "대기중"
+        txbResult.BackColor = Color.LemonChiffon
+
+        txbProdSN.Focus()
+
+    End Sub
+
+    Private Sub packingReset()
+        playCode = packKey
+
+        If packingRun() = False Then
+            txbResult.BackColor = Color.Red
+            txbResult.Text = "처리실패"
+        End If
+    End Sub
+
+    Private Sub resetFunc()
+
+        varClear()
+        stateTxbClear()
+        startTxbResult()
+        mainClear()
+        cartClear()
+
+    End Sub
+
+    Private Sub btnMore_Click(sender As Object, e As EventArgs)
+
+        If loadLocalFile() Then
+            countForm.ShowDialog()
+        End If
+
+    End Sub
+
+    Private Sub countOut()
+        ' Odd indexes 1 to 7 are the Pro counts and even indexes 2 to 8 are the Lux counts, so the
+        ' order here is not sequential.
+        txbCount.Text = prodComCount(0)
+        txbProSet.Text = prodComCount(1)
+        txbProFace.Text = prodComCount(3)
+        txbProEye.Text = prodComCount(5)
+        txbProBody.Text = prodComCount(7)
+        txbLuxSet.Text = prodComCount(2)
+        txbLuxFace.Text = prodComCount(4)
+        txbLuxEye.Text = prodComCount(6)
+        txbLuxBody.Text = prodComCount(8)
+        txbMAX.Text = prodComCount(9)
+        txbGel.Text = comComCount(3)
+        txbAmp.Text = comComCount(5)
+    End Sub
+
+    Private Sub cartClear()
+        carttextReset()
+        cartColorReset()
+        cartRefresh()
+    End Sub
+
+End Class
