@@ -821,7 +821,7 @@ Module mySQLAddress
                 countCommand(prodInCount.Length + comDB.Goldshopbag) = "AWGoldshopbagcnt"
                 countCommand(prodInCount.Length + comDB.MorNigshotset) = "AWMorNigshotsetcnt"
                 countCommand(prodInCount.Length + comDB.CTBox) = "AWCTBoxcnt"
-                countCommand(prodInCount.Length + comDB.ElesqLiftingToner) = "AWlesqLiftingTonercnt"
+                countCommand(prodInCount.Length + comDB.ElesqLiftingToner) = "AWElesqLiftingTonercnt"
                 countCommand(prodInCount.Length + comDB.ElesqLiftingCeam) = "AWElesqLiftingCeamcnt"
                 countCommand(prodInCount.Length + comDB.ElesqLiftingECream) = "AWElesqLiftingECreamcnt"
                 countCommand(prodInCount.Length + comDB.ElesqLiftingAmp) = "AWElesqLiftingAmpcnt"
