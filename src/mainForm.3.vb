@@ -601,11 +601,11 @@ Partial Public Class mainForm
             End If
         End If
 
-        For k = 0 To ScanArray.GetLength(0) - 1
+        For k = 0 To ScanArray.GetLength(1) - 1
             ' setFace and setEye are strings, so this compares text, and "06000" does not equal
             ' "6000".
-            If ScanArray(k, 2) = setFace And
-                ScanArray(k, 3) = setEye Then
+            If ScanArray(2, k) = setFace And
+                ScanArray(3, k) = setEye Then
 
                 i = runShotFunc(k, i)
 
