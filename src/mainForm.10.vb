@@ -46,26 +46,26 @@ Partial Public Class mainForm
         Call prodInfoOut(0)
     End Sub
 
-    Private Sub txbEvSearch_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txbEvSearch_KeyDown(sender As Object, e As KeyEventArgs) Handles txbEvSearch.KeyDown
         If e.KeyCode = Keys.Enter Then
             Call btnEvSearch_Click(sender, New EventArgs)
         End If
     End Sub
 
-    Private Sub txbEventName_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txbEventName_KeyDown(sender As Object, e As KeyEventArgs) Handles txbEventName.KeyDown
         If e.KeyCode = Keys.Enter Then
             Call btnReg_Click(sender, New EventArgs)
         End If
     End Sub
 
-    Private Sub txbEventDel_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txbEventDel_KeyDown(sender As Object, e As KeyEventArgs) Handles txbEventDel.KeyDown
         If e.KeyCode = Keys.Enter Then
             Call btnEventDel_Click(sender, New EventArgs)
         End If
     End Sub
 
 
-    Private Sub dgvSearch_CellClick(sender As Object, e As DataGridViewCellEventArgs) '검색결과 클릭시 해당 행의 정보값 읽기 및 텍스트박스에 출력
+    Private Sub dgvSearch_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvSearch.CellClick '검색결과 클릭시 해당 행의 정보값 읽기 및 텍스트박스에 출력
         ' Reads the selected row rather than e.RowIndex.
         Dim clickRow As Integer = dgvSearch.SelectedRows(0).Index
         Call prodInfoOut(clickRow)
@@ -92,7 +92,7 @@ Partial Public Class mainForm
         autoUse = dgvSearch.Rows(selNum).Cells(5).Value
     End Sub
 
-    Private Sub txbEvCount_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txbEvCount_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txbEvCount.KeyPress
         ' 입력받은 문자열이 숫자가 아니면 처리하지 않음
         If Char.IsDigit(e.KeyChar) = False And Char.IsControl(e.KeyChar) = False Then
             ' Control characters pass, so Backspace still works.
@@ -100,7 +100,7 @@ Partial Public Class mainForm
         End If
     End Sub
 
-    Private Sub btnEventDel_Click(sender As Object, e As EventArgs) '이벤트명 입력 및 삭제
+    Private Sub btnEventDel_Click(sender As Object, e As EventArgs) Handles btnEventDel.Click '이벤트명 입력 및 삭제
         ' Only spaces are removed before the blank check.
         If txbEventDel.Text.Replace(" ", "") = "" Then
             MsgBox("삭제할 이벤트명을 입력하여 주십시오.", vbExclamation)
@@ -130,7 +130,7 @@ Partial Public Class mainForm
         End If
     End Function
 
-    Private Sub btnEvRowDel_Click(sender As Object, e As EventArgs) '이벤트 표에서 삭제
+    Private Sub btnEvRowDel_Click(sender As Object, e As EventArgs) Handles pnMassTime.Click '이벤트 표에서 삭제
         Dim rowNum As Integer = dgvEvent.SelectedCells(0).RowIndex
         ' The whole row is selected so the confirmation clearly refers to the highlighted event.
         dgvEvent.Rows(rowNum).Selected = True
@@ -163,7 +163,7 @@ Partial Public Class mainForm
     ''' Administrator login comes first, then a confirmation, before every row of applyPackEvent is
     ''' deleted.
     ''' </summary>
-    Private Sub btnEvAllDel_Click(sender As Object, e As EventArgs)
+    Private Sub btnEvAllDel_Click(sender As Object, e As EventArgs) Handles btnEvAllDel.Click
         loginForm.loginMode = False
         loginForm.ShowDialog()
         If loginForm.runSwitch Then
@@ -194,7 +194,7 @@ Partial Public Class mainForm
 #Region "출고 모드 변경"
     ''모드 변경 시 특정 기능 활성화 및 비활성화(출고/물류 모드 변경)''
 
-    Private Sub btnChange_Click(sender As Object, e As EventArgs)
+    Private Sub btnChange_Click(sender As Object, e As EventArgs) Handles btnChange.Click
         If rdbMode2.Checked Then
             Call loadConfig(4)
         Else
@@ -253,7 +253,7 @@ Partial Public Class mainForm
         btnOK.Size = New Size(110, 64)
     End Sub
 
-    Private Sub lbPCNum_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub lbPCNum_DoubleClick(sender As Object, e As EventArgs) Handles lbPCNum.DoubleClick
         If txbPCNum.Enabled Then
             ' Locking needs no login; unlocking needs administrator approval.
             txbPCNum.Enabled = False
@@ -283,12 +283,12 @@ Partial Public Class mainForm
 
 #Region "가상버튼 - weightForm 테스트용"
 
-    Private Sub Button1_Click_1(sender As Object, e As EventArgs)
+    Private Sub Button1_Click_1(sender As Object, e As EventArgs) Handles Button1.Click
         weightSum = 50
         weightForm.ShowDialog()
     End Sub
 
-    Private Sub rdbMode1_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub rdbMode1_CheckedChanged(sender As Object, e As EventArgs) Handles rdbMode1.CheckedChanged
         ' Only disables the groups; rdbMode2's handler enables them again.
         If rdbMode1.Checked Then
             gbAuto.Enabled = False
@@ -296,7 +296,7 @@ Partial Public Class mainForm
         End If
     End Sub
 
-    Private Sub rdbMode2_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub rdbMode2_CheckedChanged(sender As Object, e As EventArgs) Handles rdbMode2.CheckedChanged
         If rdbMode2.Checked Then
             gbAuto.Enabled = True
             gbMass.Enabled = True
@@ -443,7 +443,7 @@ Partial Public Class mainForm
 #Region "물류자동화모드 개별 함수"
 
     ' ''''상태에 따른 가능 불가능 설정''''
-    Private Sub lbPacking_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub lbPacking_DoubleClick(sender As Object, e As EventArgs) Handles lbPacking.DoubleClick
         If rdbMode2.Checked Then '포장 자동화 모드 선택시
             ' Double-click toggles the lock. Locking stores autoCount and marks it ready, and
             ' unlocking clears the ready flag until the count is locked again.
@@ -463,7 +463,7 @@ Partial Public Class mainForm
 
 #Region "프린터 옵션 설정, 인쇄 테스트, 라벨 파일 오픈"
 
-    Private Sub btnPrint_Click(sender As Object, e As EventArgs)
+    Private Sub btnPrint_Click(sender As Object, e As EventArgs) Handles btnPrint.Click
         Dim saveData(1) As String
         Dim prnList As New ArrayList(System.Drawing.Printing.PrinterSettings.InstalledPrinters)
         prnList.Sort() ' 목록 정렬
@@ -476,7 +476,7 @@ Partial Public Class mainForm
         Next
     End Sub
 
-    Private Sub btnLabelChange_Click(sender As Object, e As EventArgs)
+    Private Sub btnLabelChange_Click(sender As Object, e As EventArgs) Handles btnLabelChange.Click
         Dim openFileName As String = openFile()
         If openFileName <> "FAIL" Then
             txblabelAd.Text = openFileName
@@ -500,7 +500,7 @@ Partial Public Class mainForm
         End If
     End Function
 
-    Private Sub dgvPrint_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub dgvPrint_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvPrint.CellDoubleClick
         Dim saveRow As Integer = dgvPrint.SelectedRows(0).Index
         ' Only printers whose name contains "zdesigner" or "brother", in any case, are accepted.
         If InStr(dgvPrint.Rows(saveRow).Cells(1).Value.ToString.ToLower, "zdesigner") > 0 Or InStr(dgvPrint.Rows(saveRow).Cells(1).Value.ToString.ToLower, "brother") > 0 Then
@@ -511,14 +511,14 @@ Partial Public Class mainForm
         End If
     End Sub
 
-    Private Sub btnPrintSave_Click(sender As Object, e As EventArgs)
+    Private Sub btnPrintSave_Click(sender As Object, e As EventArgs) Handles btnPrintSave.Click
         Call saveConfig(3)
         MsgBox("저장을 완료하였습니다.", vbInformation)
         ' printChange marks unsaved printer settings and is cleared only after saveConfig(3).
         printChange = False
     End Sub
 
-    Private Sub txbBarValue_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txbBarValue_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txbBarValue.KeyPress
         printChange = True
     End Sub
 
@@ -725,19 +725,19 @@ Partial Public Class mainForm
 
 #End Region
 
-    Private Sub txbProdSN_focus(sender As Object, e As EventArgs)
+    Private Sub txbProdSN_focus(sender As Object, e As EventArgs) Handles txbProdSN.GotFocus
         ' Moves the caret to the end so scanned text is appended rather than inserted.
         Call txbProdSN.Select(txbProdSN.Text.Length, 0)
     End Sub
 
-    Private Sub txbPacking_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txbPacking_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txbPacking.KeyPress
         ' 입력받은 문자열이 숫자가 아니면 처리하지 않음
         If Char.IsDigit(e.KeyChar) = False And Char.IsControl(e.KeyChar) = False Then
             e.Handled = True
         End If
     End Sub
 
-    Private Sub txbPacking_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txbPacking_KeyDown(sender As Object, e As KeyEventArgs) Handles txbPacking.KeyDown
         If e.KeyCode = Keys.Enter Then
             ' Enter locks the count in the same way as the double-click.
             txbPacking.Enabled = False
@@ -749,7 +749,7 @@ Partial Public Class mainForm
 
 #Region "TESTAREA"
 
-    Private Sub successTimer_Tick(sender As Object, e As EventArgs)
+    Private Sub successTimer_Tick(sender As Object, e As EventArgs) Handles successTimer.Tick
         ' When autoSuccess starts as False, the result stays visible for two ticks before "대기중"
         ' comes back.
         If autoSuccess = False Then
@@ -762,22 +762,22 @@ Partial Public Class mainForm
 
     End Sub
 
-    Private Sub txbResult_gotFocus(sender As Object, e As EventArgs)
+    Private Sub txbResult_gotFocus(sender As Object, e As EventArgs) Handles txbResult.GotFocus
         ' Keeps barcode scanner input going into txbProdSN.
         txbProdSN.Focus()
     End Sub
 
-    Private Sub ckbInv_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub ckbInv_CheckedChanged(sender As Object, e As EventArgs) Handles ckbInv.CheckedChanged
         txbProdSN.Focus()
     End Sub
 
-    Private Sub txbPacking_gotFocus(sender As Object, e As EventArgs)
+    Private Sub txbPacking_gotFocus(sender As Object, e As EventArgs) Handles txbPacking.GotFocus
         ' While the count is locked, focus goes back to the scanner box.
         If autoCountReady Then
             txbProdSN.Focus()
         End If
     End Sub
-    Private Sub btndgvReset_Click(sender As Object, e As EventArgs)
+    Private Sub btndgvReset_Click(sender As Object, e As EventArgs) Handles btndgvReset.Click
         If dgvRefresh() Then
             dgvEvent.Refresh()
         Else
@@ -822,7 +822,7 @@ Partial Public Class mainForm
         printChange = True
     End Sub
 
-    Private Sub ckbWeight_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub ckbWeight_CheckedChanged(sender As Object, e As EventArgs) Handles ckbWeight.CheckedChanged
         If ckbWeight.Checked Then
             rdbWeightAuto.Enabled = True
             rdbWeightCAS.Enabled = True
@@ -841,7 +841,7 @@ Partial Public Class mainForm
         End If
     End Sub
 
-    Private Sub ckbAPIuse_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub ckbAPIuse_CheckedChanged(sender As Object, e As EventArgs) Handles ckbAPIuse.CheckedChanged
 
         If ckbAPIuse.Checked Then
             gbMesDb.Enabled = True

@@ -3,7 +3,7 @@ Partial Public Class mainForm
 
     '為 Windows Form 設計工具的必要項
 
-    Private Sub txbProdSN_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txbProdSN_KeyDown(sender As Object, e As KeyEventArgs) Handles txbProdSN.KeyDown
         '捕捉 Enter
         If Not chbUseBarcode.Checked Then
             ' Enter confirms like the OK button only when barcode mode is off.

@@ -644,11 +644,11 @@ Partial Public Class mainForm
     ''' <summary>
     ''' End stops the process at once, without raising the form's closing events.
     ''' </summary>
-    Private Sub btnExit_Click(sender As Object, e As EventArgs)
+    Private Sub btnExit_Click(sender As Object, e As EventArgs) Handles btnExit.Click
         End
     End Sub
 
-    Private Sub btnLoginTest_Click(sender As Object, e As EventArgs)
+    Private Sub btnLoginTest_Click(sender As Object, e As EventArgs) Handles btnLoginTest.Click
 
         If loginForm.loginUse = False Then
             loginForm.loginMode = True
@@ -677,9 +677,6 @@ Partial Public Class mainForm
     End Sub
 
     Private Sub varDataSetting()
-
-        codeState(0) = txbIdenERP.Text
-        codeState(1) = txbIdenMES.Text
 
         ' The index-to-key mapping must match the apiCommand indexes used in mesParsing.
         apiCommand(0) = "data"
@@ -793,7 +790,7 @@ Partial Public Class mainForm
         txbResult.BackColor = Color.Green
     End Sub
 
-    Private Sub btnReset_Click(sender As Object, e As EventArgs)
+    Private Sub btnReset_Click(sender As Object, e As EventArgs) Handles btnReset.Click
         Call resetPlay()
     End Sub
 
@@ -832,7 +829,7 @@ Partial Public Class mainForm
 
     End Sub
 
-    Private Sub btnMore_Click(sender As Object, e As EventArgs)
+    Private Sub btnMore_Click(sender As Object, e As EventArgs) Handles btnMore.Click
 
         If loadLocalFile() Then
             countForm.ShowDialog()

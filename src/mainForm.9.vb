@@ -111,7 +111,7 @@ Partial Public Class mainForm
     '-----------------------------------------------------------------------------------------------------------------------------
     'options 화면 on/off
     '-----------------------------------------------------------------------------------------------------------------------------
-    Private Sub btnOption_Click(sender As Object, e As EventArgs)
+    Private Sub btnOption_Click(sender As Object, e As EventArgs) Handles btnOption.Click
         ' A visible pnMain means the main screen is shown, so this click enters options. The auto
         ' timer stops first so nothing is processed while settings change.
         If pnMain.Visible Then
@@ -188,7 +188,7 @@ Partial Public Class mainForm
     '-----------------------------------------------------------------------------------------------------------------------------
     'weight setting
     '-----------------------------------------------------------------------------------------------------------------------------
-    Private Sub cmdSerial_Click(sender As Object, e As EventArgs)
+    Private Sub cmdSerial_Click(sender As Object, e As EventArgs) Handles cmdSerial.Click
         ' This is a two-state button. "스캔" fills the port list and "연결" opens the selected port.
         ' The caption decides which one runs.
         If cmdSerial.Text = "스캔" Then
@@ -432,6 +432,9 @@ Partial Public Class mainForm
         For i As Integer = 0 To 3
             Call loadConfig(i)
         Next
+        '구분 코드는 불러온 설정값으로 판별
+        codeState(0) = txbIdenERP.Text
+        codeState(1) = txbIdenMES.Text
         Call autotitleUpdate()
         Call modeUpdate(sender, e)
     End Sub
@@ -689,7 +692,7 @@ Partial Public Class mainForm
         End If
     End Sub
 
-    Private Sub btnReg_Click(sender As Object, e As EventArgs)
+    Private Sub btnReg_Click(sender As Object, e As EventArgs) Handles btnReg.Click
         ' Checks run in this order, and only the first empty field is reported. Only spaces are
         ' stripped, so tabs count as content.
         If txbEventName.Text.Replace(" ", "") = "" Then
@@ -741,13 +744,13 @@ Partial Public Class mainForm
         End If
     End Function
 
-    Private Sub txbEvName_gotFocus(sender As Object, e As EventArgs)
+    Private Sub txbEvName_gotFocus(sender As Object, e As EventArgs) Handles txbEvName.GotFocus
         ' The item name is not typed. Focus moves to the search box so the item is picked from the
         ' search results.
         txbEvSearch.Focus()
     End Sub
 
-    Private Sub btnEvSearch_Click(sender As Object, e As EventArgs)
+    Private Sub btnEvSearch_Click(sender As Object, e As EventArgs) Handles btnEvSearch.Click
         ' The results grid is cleared even when the search text is empty.
         dgvSearch.Rows.Clear()
         If txbEvSearch.Text.Replace(" ", "") = "" Then
