@@ -249,6 +249,8 @@ Partial Public Class mainForm
     '세트 준비: 구성품(샷 없음)은 1, 디바이스는 0
     Private Sub MassProdProcess()
         beforeDataDel()
+        '이미 완료된 세트 수를 작업 수량으로 (모두 완료된 전표는 PKCodeCheck에서 거부됨)
+        MasWorkCheck()
         For i As Integer = 0 To prodArray.GetLength(1) - 1
             prodArray(7, i) = If(CDbl(prodArray(3, i)) = -1 And CDbl(prodArray(4, i)) = -1, 1, 0)
             txbArrayList(i, 2).Text = prodArray(5, i)
@@ -259,11 +261,6 @@ Partial Public Class mainForm
 
     '스캔한 디바이스를 해당 행에 등록 (등록 시 True)
     Private Function MasProdCompareFunc() As Boolean
-        If WorkSwitch AndAlso MasWorkCheck() Then
-            errorOut("작업완료")
-            errorGen("요청 수량의 작업을 모두 완료하였습니다.")
-            Return False
-        End If
         Dim row As Integer = prodRowSearch()
         If row = -1 Then Return False
         If WorkSwitch Then

@@ -39,6 +39,17 @@ Partial Public Class mainForm
                         End If
                     Next i
 
+                    '세트 코드: 스캔한 시리얼을 세트 행으로 되돌림
+                    If setCodeUse = True Then
+                        For i As Integer = 0 To prodArray.GetLength(1) - 1
+                            For a As Integer = 0 To apiArray.GetLength(1) - 1
+                                If prodArray(6, i) <> Nothing And prodArray(10, i) = apiArray(10, a) Then
+                                    If apiItemReg(prodArray(6, i), i, a) = "FAIL" Then Return False
+                                End If
+                            Next a
+                        Next i
+                    End If
+
                     ' mesDataReg returns True when a call fails, the reverse of the other helpers.
                     ' The order rows inserted above stay in the table when that happens.
                     If mesDataReg() = True Then
