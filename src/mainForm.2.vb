@@ -519,7 +519,7 @@ Partial Public Class mainForm
     End Sub
 
 
-    Dim weightOkNg As Boolean = False
+    Public weightOkNg As Boolean = False
 
     Private Sub btnStart_Click(sender As Object, e As EventArgs) Handles btnStart.Click
         If nowFullCount = tgtFullCount Then
@@ -720,7 +720,7 @@ Partial Public Class mainForm
             If DBQueryReader(DBCmd) Then
                 Dim ArrayRange As Int16 = (sqlDataQuery.Length / 5) - 1
                 Dim AddOne As Int32 = 0
-                ReDim prodArray(9, ArrayRange)
+                ReDim prodArray(10, ArrayRange)
                 For i = 0 To ArrayRange
                     For j = 0 To 4
                         prodArray(j, i) = sqlDataQuery(AddOne)
