@@ -11,7 +11,7 @@ DLL=stubs/mes-api/bin/Release/net10.0/mes-api.dll
 if [ ! -f "$DLL" ] || [ -n "$(find stubs/mes-api -name '*.vb*' -newer "$DLL")" ]; then
     dotnet build -c Release stubs/mes-api/mes-api.vbproj >/tmp/mes-api-build.log 2>&1 || { cat /tmp/mes-api-build.log; exit 1; }
 fi
-nohup dotnet "$DLL" >/tmp/mes-api.log 2>&1 &
+nohup dotnet "$DLL" >/tmp/mes-api.log 2>&1 3>&- 4>&- 5>&- 6>&- 7>&- 8>&- 9>&- &
 for i in $(seq 50); do
     curl -s -o /dev/null "http://localhost:$MES_PORT/" && exit 0
     sleep 0.2

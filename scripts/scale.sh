@@ -21,7 +21,7 @@ EXE=stubs/scale/bin/Debug/net48/ScaleStub.exe
 
 sed 's#^<configuration>#&\n\t<dllmap dll="MonoPosixHelper" os="!windows">\n\t\t<dllentry dll="libc.so.6" name="set_signal" target="isatty"/>\n\t</dllmap>#' /etc/mono/config > "$CONF"
 if ! { [ -f /tmp/scale-socat.pid ] && kill -0 "$(cat /tmp/scale-socat.pid)" 2>/dev/null; }; then
-    nohup socat pty,raw,echo=0,link=$PORT pty,raw,echo=0,link=$IN >/tmp/scale-socat.log 2>&1 &
+    nohup socat pty,raw,echo=0,link=$PORT pty,raw,echo=0,link=$IN >/tmp/scale-socat.log 2>&1 3>&- 4>&- 5>&- 6>&- 7>&- 8>&- 9>&- &
     echo $! > /tmp/scale-socat.pid
     for i in $(seq 50); do [ -e $PORT ] && [ -e $IN ] && break; sleep 0.1; done
 fi
