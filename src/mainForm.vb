@@ -71,7 +71,7 @@ Partial Public Class mainForm
     ''' OverflowException once it exceeds 2,147,483,647.
     ''' </summary>
     Public InputCnt As Long
-    Public InputCntVal As Integer
+    Public InputCntVal As Integer = 10
     Private countReset As Boolean
     Private autoCountReady As Boolean
     Private autoSuccess As Boolean
