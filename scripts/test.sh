@@ -9,6 +9,7 @@ bash scripts/setup.sh || exit 1
 dotnet build tests/SalesPackingTests.vbproj -nologo -v q || exit 1
 packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
 export MONO_IOMAP=all MONO_CONFIG=/tmp/scale-mono.config
+rm -f tests/bin/results.xml
 xvfb-run -a -s "-screen 0 1920x1080x24" mono "$packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" \
     tests/bin/Debug/net48/SalesPackingTests.dll -parallel none -noshadow -xml tests/bin/results.xml "$@"
 rc=$?

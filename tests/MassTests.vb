@@ -64,6 +64,7 @@ Public Class MassTests
             Ui.Options(Sub()
                            Main.ckbWeight.Checked = False
                            Main.rdbMode1.Checked = True
+                           Main.rdbAuto1.Checked = True
                            Main.rdbNew.PerformClick()
                        End Sub)
         End Try

@@ -27,6 +27,7 @@ Friend Module Ui
     Public Sub Start()
         If uiThread IsNot Nothing Then Return
         'the station's identifiers: PC number^ERP^MES^weight+^weight-^limit count
+        If IO.Directory.Exists(IO.Path.Combine(BaseDir, "Config")) Then IO.Directory.Delete(IO.Path.Combine(BaseDir, "Config"), True)
         IO.Directory.CreateDirectory(IO.Path.Combine(BaseDir, "Config"))
         IO.File.WriteAllText(IO.Path.Combine(BaseDir, "Config", "DivideConfig.ini"), "01^ERP^OS^50^50^5")
         uiThread = New Thread(
@@ -38,6 +39,11 @@ Friend Module Ui
                 AddHandler Main.Shown, Sub() shown.Set()
                 Application.Run(Main)
             End Sub)
+        'the program closes before the test domain unloads
+        AddHandler AppDomain.CurrentDomain.DomainUnload, Sub()
+                                                            Main.Invoke(Sub() Application.ExitThread())
+                                                            uiThread.Join(10000)
+                                                        End Sub
         uiThread.SetApartmentState(ApartmentState.STA)
         uiThread.IsBackground = True
         uiThread.Start()
@@ -62,10 +68,11 @@ Friend Module Ui
             End Sub)
     End Sub
 
-    ''' <summary>Mode 1, with a logistics radio clicked so that the change is saved.</summary>
+    ''' <summary>Mode 1 (the registration process), with a logistics radio clicked so that the change is saved.</summary>
     Public Sub Mode1()
         Options(Sub()
                     Main.rdbMode1.Checked = True
+                    Main.rdbAuto1.Checked = True
                     Main.rdbNew.PerformClick()
                 End Sub)
     End Sub
