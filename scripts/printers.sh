@@ -5,6 +5,8 @@
 # from the bpac stand-in). Jobs sent with `lp -o raw` pass through unchanged.
 # OUTPUT: each job is written to /var/spool/labels/<queue>.out (root, mode 0600), replacing the
 # previous job, e.g. cat /var/spool/labels/ZDesigner_ZD421.out
+# CUPS also keeps every job's data as /var/spool/cups/d<5-digit job id>-001 (PreserveJobFiles,
+# 1 day by default); `lpstat -W all -o <queue>` lists the job ids.
 set -e
 OUT=/var/spool/labels
 mkdir -p "$OUT"
