@@ -17,7 +17,7 @@ Public Class DialogTests
     'the scale stand-in sends 80 CAS frames of grams
     Private Shared Function weigh(grams As Integer) As Process
         Return Process.Start(New ProcessStartInfo("bash", "scripts/scale.sh " & grams & " CAS 80 100") With {
-            .WorkingDirectory = IO.Path.Combine(BaseDir, "..", "..", "..", ".."), .UseShellExecute = False})
+            .WorkingDirectory = RepoDir, .UseShellExecute = False})
     End Function
 
     Private Shared Function shown(f As Form, name As String) As String

@@ -52,7 +52,7 @@ Public Class MassTests
         Try
             Ui.Expect("읽기완료", Ui.Scan(Slip))
             Using scale = Process.Start(New ProcessStartInfo("bash", "scripts/scale.sh 200 CAS 40 100") With {
-                    .WorkingDirectory = IO.Path.Combine(BaseDir, "..", "..", "..", ".."), .UseShellExecute = False})
+                    .WorkingDirectory = RepoDir, .UseShellExecute = False})
                 Dim clock As Stopwatch = Stopwatch.StartNew()
                 Ui.Expect("등록완료", Ui.Scan("110008000001", Function(f) f.Name = "weightForm" AndAlso clock.Elapsed.TotalSeconds < 30))
                 scale.Kill()

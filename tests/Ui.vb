@@ -24,6 +24,13 @@ Friend Module Ui
         End Get
     End Property
 
+    'the project's folder, above tests/bin/Debug/net48
+    Public ReadOnly Property RepoDir As String
+        Get
+            Return IO.Path.GetFullPath(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(Ui).Assembly.Location), "..", "..", "..", ".."))
+        End Get
+    End Property
+
     Public Sub Start()
         If uiThread IsNot Nothing Then Return
         'the station's identifiers: PC number^ERP^MES^weight+^weight-^limit count
@@ -39,11 +46,6 @@ Friend Module Ui
                 AddHandler Main.Shown, Sub() shown.Set()
                 Application.Run(Main)
             End Sub)
-        'the program closes before the test domain unloads
-        AddHandler AppDomain.CurrentDomain.DomainUnload, Sub()
-                                                            Main.Invoke(Sub() Application.ExitThread())
-                                                            uiThread.Join(10000)
-                                                        End Sub
         uiThread.SetApartmentState(ApartmentState.STA)
         uiThread.IsBackground = True
         uiThread.Start()
@@ -104,9 +106,21 @@ Friend Module Ui
         Assert.True(expected = actual, actual & " <> " & expected & ": " & String.Join(" / ", Messages))
     End Sub
 
+    Private ReadOnly opened As New Dictionary(Of Form, Date)
+
     Private Sub answerDialogs(sender As Object, e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If f Is Main OrElse Not f.Visible OrElse Not f.Modal Then Continue For
+            If f Is Main OrElse Not f.Visible OrElse Not f.Modal Then
+                opened.Remove(f)
+                Continue For
+            End If
+            If Not opened.ContainsKey(f) Then opened(f) = Now
+            'a dialog left open for a minute is cancelled, so that no run hangs
+            If (Now - opened(f)).TotalSeconds > 60 Then
+                Messages.Add("timeout " & DialogText(f))
+                f.DialogResult = DialogResult.Cancel
+                Continue For
+            End If
             If Answer IsNot Nothing AndAlso Answer(f) Then Continue For
             Messages.Add(DialogText(f))
             f.DialogResult = DialogResult.OK
