@@ -56,62 +56,48 @@ Module mySQLModule
 
     '모든 행의 값을 sqlDataQuery에 저장 (실패 또는 행이 없으면 False)
     Public Function DBQueryReader(sql As String, ParamArray values() As Object) As Boolean
-        Try
-            Using con As New MySqlConnection(mySQLConnection)
-                con.Open()
-                Using cmd As New MySqlCommand(sql, con)
-                    addValues(cmd, values)
-                    Using reader = cmd.ExecuteReader()
-                        sqlDataQuery = readAll(reader)
-                    End Using
-                End Using
-            End Using
-            Return sqlDataQuery.Length > 0
-        Catch ex As Exception
-            Debug.Print("DBQueryReader 오류: " & ex.Message)
-            sqlDataQuery = New String() {}
-            Return False
-        End Try
+        sqlDataQuery = readAll(New MySqlConnection(mySQLConnection), sql, values)
+        Return sqlDataQuery.Length > 0
     End Function
 
     'MES PostgreSQL 조회 (pgDataQuery에 저장)
     Public Function pgDBQueryReader(sql As String) As Boolean
-        Try
-            Using con As New NpgsqlConnection(pgConnection)
-                con.Open()
-                Using cmd As New NpgsqlCommand(sql, con)
-                    Using reader = cmd.ExecuteReader()
-                        pgDataQuery = readAll(reader)
-                    End Using
-                End Using
-            End Using
-            Return pgDataQuery.Length > 0
-        Catch ex As Exception
-            Debug.Print("pgDBQueryReader 오류: " & ex.Message)
-            pgDataQuery = New String() {}
-            Return False
-        End Try
+        pgDataQuery = readAll(New NpgsqlConnection(pgConnection), sql, {})
+        Return pgDataQuery.Length > 0
     End Function
 
     '새 SQL의 값은 @p0, @p1 ... 파라미터로 전달
-    Private Sub addValues(cmd As MySqlCommand, values() As Object)
+    Private Sub addValues(cmd As System.Data.Common.DbCommand, values() As Object)
         For i As Integer = 0 To values.Length - 1
-            cmd.Parameters.AddWithValue("@p" & i, values(i))
+            Dim parameter = cmd.CreateParameter()
+            parameter.ParameterName = "@p" & i
+            parameter.Value = If(values(i), DBNull.Value)
+            cmd.Parameters.Add(parameter)
         Next
     End Sub
 
-    'NULL은 "0"으로 읽음
-    Private Function readAll(reader As System.Data.IDataReader) As String()
-        Dim values As New List(Of String)
-        Do While reader.Read()
-            For i As Integer = 0 To reader.FieldCount - 1
-                If reader.IsDBNull(i) Then
-                    values.Add("0")
-                Else
-                    values.Add(Convert.ToString(reader.GetValue(i)))
-                End If
-            Next
-        Loop
-        Return values.ToArray()
+    '모든 행의 값, 행 순서대로 (NULL은 "0", 실패 시 빈 배열)
+    Private Function readAll(con As System.Data.Common.DbConnection, sql As String, values() As Object) As String()
+        Dim result As New List(Of String)
+        Try
+            Using con
+                con.Open()
+                Using cmd = con.CreateCommand()
+                    cmd.CommandText = sql
+                    addValues(cmd, values)
+                    Using reader = cmd.ExecuteReader()
+                        Do While reader.Read()
+                            For i As Integer = 0 To reader.FieldCount - 1
+                                result.Add(If(reader.IsDBNull(i), "0", Convert.ToString(reader.GetValue(i))))
+                            Next
+                        Loop
+                    End Using
+                End Using
+            End Using
+        Catch ex As Exception
+            Debug.Print("조회 오류: " & ex.Message)
+            result.Clear()
+        End Try
+        Return result.ToArray()
     End Function
 End Module
