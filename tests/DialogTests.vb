@@ -158,25 +158,31 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub InvoiceAndCounts_AnEmptyInvoiceIsRefusedCancelFailsTheSaveAndCountFormShowsTheTotal()
+    Public Sub InvoiceAndCounts_AnEmptyInvoiceIsRefusedCancelFailsTheSaveAndCountFormShowsEachTotalByItsSlot()
+        Db.Exec("INSERT INTO telranorTesterDB.telranorComponentTbl (ItemCode,ProdCode,ItemName,Barcode,Weight) VALUES ('ITEM-AMP',5,'앰플','88000000005',50)")
         Db.OrderRow(Slip, "ITEM-F1", 1, 6000, 0)
+        Db.OrderRow(Slip, "ITEM-AMP", 1, 0, 0)
         Db.Cart("110030000003", 6000)
         Ui.Layout(slip:=True)
-        Dim total As Func(Of Integer) = Function()
-                                            Dim count As Integer = 0
-                                            Ui.Run(Sub() Main.btnMore.PerformClick(),
-                                                   Function(f)
-                                                       If f.Name <> "countForm" Then Return False
-                                                       'the first count column is the day's packing count
-                                                       count = CInt(Val(CType(f.Controls.Find("dgvCount", True)(0), DataGridView).Rows(0).Cells(1).Value))
-                                                       f.DialogResult = DialogResult.OK
-                                                       Return True
-                                                   End Function)
-                                            Return count
-                                        End Function
-        Dim before As Integer = total()
+        'countForm's rows, slot name to total
+        Dim total As Func(Of Dictionary(Of String, Integer)) =
+            Function()
+                Dim counts As New Dictionary(Of String, Integer)
+                Ui.Run(Sub() Main.btnMore.PerformClick(),
+                       Function(f)
+                           If f.Name <> "countForm" Then Return False
+                           For Each row As DataGridViewRow In CType(f.Controls.Find("dgvCount", True)(0), DataGridView).Rows
+                               counts.Add(CStr(row.Cells(0).Value), CInt(row.Cells(1).Value))
+                           Next
+                           f.DialogResult = DialogResult.OK
+                           Return True
+                       End Function)
+                Return counts
+            End Function
+        Dim before As Dictionary(Of String, Integer) = total()
         Ui.Expect("읽기완료", Ui.Scan(Slip))
         Ui.Expect("확인 완료", Ui.Scan("110030000003"))
+        Ui.Expect("확인 완료", Ui.Scan("88000000005"))
 
         Dim refusal As String = ""
         Ui.Run(Sub() Main.btnStart.PerformClick(),
@@ -204,6 +210,10 @@ Public Class DialogTests
                    Return True
                End Function)
         Ui.Expect("등록완료", Main.txbResult.Text)
-        Assert.Equal(before + 1, total())
+        Dim after As Dictionary(Of String, Integer) = total()
+        Assert.Equal(106, after.Count)
+        For Each slot In {"packingCount", "proface", "ample"}
+            Assert.Equal(before(slot) + 1, after(slot))
+        Next
     End Sub
 End Class
