@@ -266,13 +266,13 @@ Partial Public Class mainForm
     End Function
     Private Function WorkNowState() As Int32
         If rdbAuto2.Checked Then
-            DBCmd = "SELECT COUNT(Number) FROM " & applySalesDB & " WHERE ConnectPack = '" & playCode & "' AND Weight > 0"
+            DBCmd = "SELECT COUNT(Number) FROM " & applySalesDB & " WHERE ConnectPack = @p0 AND Weight > 0"
 
         Else
-            DBCmd = "SELECT COUNT(Number) FROM " & applySalesDB & " WHERE ConnectPack = '" & playCode & "'"
+            DBCmd = "SELECT COUNT(Number) FROM " & applySalesDB & " WHERE ConnectPack = @p0"
         End If
 
-        Dim DBResult As String = DBQueryScalar(DBCmd)
+        Dim DBResult As String = DBQueryScalar(DBCmd, playCode)
 
         If DBResult = "False" Then
             Return 0
@@ -588,8 +588,8 @@ Partial Public Class mainForm
                                                     & "os.customer_id,os.receiver_name,os.receiver_phone_number,os.receiver_zip_code,io.description,os.receiver_address " _
                                                     & "from order_details od join order_sheets os on os.id = od.order_sheet_id join item_outflows io on io.order_detail_id = od.id " _
                                                     & "left outer join companies co on co.id = os.partner_id " _
-                                                    & "where os.code = '" & playCode & "' and od.deleted_at is null;"
-            If pgDBQueryReader(DBCmd) Then
+                                                    & "where os.code = @p0 and od.deleted_at is null;"
+            If pgDBQueryReader(DBCmd, playCode) Then
                 For i = 0 To pgDataQuery.Length - 1
                     apiData(i) = pgDataQuery(i)
                 Next i
@@ -615,8 +615,8 @@ Partial Public Class mainForm
         Try
             DBCmd = "select it.code,it.name,io.expected_out_count,io.id from order_details od join items it on it.id = od.item_id " _
                     & "join order_sheets os on os.id = od.order_sheet_id join item_outflows io on io.order_detail_id = od.id " _
-                    & "where os.code = '" & playCode & "' and od.deleted_at is null and io.state = 'registered';"
-            If pgDBQueryReader(DBCmd) Then
+                    & "where os.code = @p0 and od.deleted_at is null and io.state = 'registered';"
+            If pgDBQueryReader(DBCmd, playCode) Then
                 Dim ArrayRange As Int16 = (pgDataQuery.Length / 4) - 1
                 Dim AddOne As Int32 = 0
                 ReDim prodArray(10, ArrayRange)
@@ -668,8 +668,8 @@ Partial Public Class mainForm
     End Function
 
     Private Function stateInfoRun() As Boolean
-        DBCmd = "SELECT Orderer_Name,Phone_Number FROM " & applyOrderDB & " WHERE Order_Code = '" & playCode & "' GROUP BY Order_Code"
-        If DBQueryReader(DBCmd) Then
+        DBCmd = "SELECT Orderer_Name,Phone_Number FROM " & applyOrderDB & " WHERE Order_Code = @p0 GROUP BY Order_Code"
+        If DBQueryReader(DBCmd, playCode) Then
             If sqlDataQuery.Length = 2 Then
                 apiData(4) = sqlDataQuery(0)
                 apiData(5) = sqlDataQuery(1)
@@ -716,8 +716,8 @@ Partial Public Class mainForm
     End Function
     Private Function stateCodeRun() As Boolean
         Try
-            DBCmd = "SELECT Item_Code,Item_Name,Item_Count,Apply_Face,Apply_Eye FROM " & applyOrderDB & " WHERE Order_Code = '" & playCode & "'"
-            If DBQueryReader(DBCmd) Then
+            DBCmd = "SELECT Item_Code,Item_Name,Item_Count,Apply_Face,Apply_Eye FROM " & applyOrderDB & " WHERE Order_Code = @p0"
+            If DBQueryReader(DBCmd, playCode) Then
                 Dim ArrayRange As Int16 = (sqlDataQuery.Length / 5) - 1
                 Dim AddOne As Int32 = 0
                 ReDim prodArray(10, ArrayRange)

@@ -61,8 +61,8 @@ Module mySQLModule
     End Function
 
     'MES PostgreSQL 조회 (pgDataQuery에 저장)
-    Public Function pgDBQueryReader(sql As String) As Boolean
-        pgDataQuery = readAll(New NpgsqlConnection(pgConnection), sql, {})
+    Public Function pgDBQueryReader(sql As String, ParamArray values() As Object) As Boolean
+        pgDataQuery = readAll(New NpgsqlConnection(pgConnection), sql, values)
         Return pgDataQuery.Length > 0
     End Function
 

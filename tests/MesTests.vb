@@ -136,6 +136,9 @@ Public Class MesTests
 
             Ui.Expect("데이터오류", Ui.Scan("OS261216-00009"))
             Assert.Contains("데이터가 존재하지 않습니다", lastMessage())
+
+            pg("UPDATE order_sheets SET code = 'OS261216-O''0001'")
+            Ui.Expect("읽기완료", Ui.Scan("OS261216-O'0001"))
         Finally
             logout()
             apiOption(False)

@@ -21,6 +21,7 @@ Public Class OrderTests
         Db.OrderRow(Slip, "ITEM-F1", 2, 6000, 0)
         Db.OrderRow(Slip, "ITEM-GEL", 1, 0, 0)
         Db.OrderRow("OS261216-00002", "ITEM-F1", 1, 6000, 0, "release")
+        Db.OrderRow("OS261216-O'0003", "ITEM-GEL", 1, 0, 0)
 
         Ui.Expect("읽기완료", Ui.Scan(Slip))
         Assert.Equal("ITEM-F1", listed(0))
@@ -32,6 +33,8 @@ Public Class OrderTests
         Ui.Expect("등록오류", Ui.Scan("OS261216-99999"))
         Assert.Contains("데이터가 존재하지 않습니다", lastMessage())
         Ui.Expect("출고완료", Ui.Scan("OS261216-00002"))
+        Ui.Expect("읽기완료", Ui.Scan("OS261216-O'0003"))
+        Assert.Equal("ITEM-GEL", listed(0))
     End Sub
 
     <Fact>
