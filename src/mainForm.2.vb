@@ -140,7 +140,7 @@ Partial Public Class mainForm
             If System.IO.File.Exists(FileName) Then
                 Reader = System.IO.File.ReadAllText(FileName)
                 If UBound(Split(Reader, CheckDate, -1, vbBinaryCompare)) > 0 Then
-                    Reader = Mid(Reader, InStr(Reader, CheckDate, vbBinaryCompare), InStr(Reader, vbNewLine, vbBinaryCompare) - 1)
+                    Reader = Split(Mid(Reader, InStr(Reader, CheckDate, vbBinaryCompare)), vbNewLine)(0)
                     viewCountSet(Reader)
                 End If
             End If

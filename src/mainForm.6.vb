@@ -44,7 +44,7 @@ Partial Public Class mainForm
 
             logFileName = logFilePath & "\" & logDataNow & ".csv"
 
-            Dim logDataStr As String = logTimeNow & "," & packingCode & "," & logDataSet()
+            Dim logDataStr As String = logDataSet()
 
             If logDataStr = "FAIL" Then
                 errorOut("저장오류")
@@ -52,6 +52,7 @@ Partial Public Class mainForm
                 saveLogData = True
                 Exit Function
             End If
+            logDataStr = logTimeNow & "," & packingCode & "," & logDataStr
 
             If File.Exists(logFileName) = True Then
                 localAllData = File.ReadAllText(logFileName, System.Text.Encoding.UTF8)
@@ -218,7 +219,6 @@ Partial Public Class mainForm
 
             localDataFileName = localDataFileName & "\" & localDateYear & "_" & localDateMonth & ".csv"
             localData = saveLocalCount()
-            localData = localDateAll & "," & localData
 
             If localData = "N" Then
                 errorOut("저장오류")
@@ -226,6 +226,7 @@ Partial Public Class mainForm
                 saveLocalFile = True
                 Exit Function
             End If
+            localData = localDateAll & "," & localData
 
             If File.Exists(localDataFileName) = True Then
                 localAllData = File.ReadAllText(localDataFileName, System.Text.Encoding.UTF8)

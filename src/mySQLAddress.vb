@@ -455,6 +455,8 @@ Module mySQLAddress
                     comInCount(comDB.Goldshopbag) = ckCount
                 Case comDB.MorNigshotset
                     comInCount(comDB.MorNigshotset) = ckCount
+                Case comDB.CTBox
+                    comInCount(comDB.CTBox) = ckCount
                 Case comDB.ElesqLiftingToner
                     comInCount(comDB.ElesqLiftingToner) = ckCount
                 Case comDB.ElesqLiftingCeam

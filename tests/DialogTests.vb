@@ -159,9 +159,10 @@ Public Class DialogTests
 
     <Fact>
     Public Sub InvoiceAndCounts_AnEmptyInvoiceIsRefusedCancelFailsTheSaveAndCountFormShowsEachTotalByItsSlot()
-        Db.Exec("INSERT INTO telranorTesterDB.telranorComponentTbl (ItemCode,ProdCode,ItemName,Barcode,Weight) VALUES ('ITEM-AMP',5,'앰플','88000000005',50)")
+        Db.Exec("INSERT INTO telranorTesterDB.telranorComponentTbl (ItemCode,ProdCode,ItemName,Barcode,Weight) VALUES ('ITEM-AMP',5,'앰플','88000000005',50),('ITEM-CTB',79,'C/T 박스','88000000079',300)")
         Db.OrderRow(Slip, "ITEM-F1", 1, 6000, 0)
         Db.OrderRow(Slip, "ITEM-AMP", 1, 0, 0)
+        Db.OrderRow(Slip, "ITEM-CTB", 1, 0, 0)
         Db.Cart("110030000003", 6000)
         Ui.Layout(slip:=True)
         'countForm's rows, slot name to total
@@ -183,6 +184,7 @@ Public Class DialogTests
         Ui.Expect("읽기완료", Ui.Scan(Slip))
         Ui.Expect("확인 완료", Ui.Scan("110030000003"))
         Ui.Expect("확인 완료", Ui.Scan("88000000005"))
+        Ui.Expect("확인 완료", Ui.Scan("88000000079"))
 
         Dim refusal As String = ""
         Ui.Run(Sub() Main.btnStart.PerformClick(),
@@ -212,8 +214,14 @@ Public Class DialogTests
         Ui.Expect("등록완료", Main.txbResult.Text)
         Dim after As Dictionary(Of String, Integer) = total()
         Assert.Equal(106, after.Count)
-        For Each slot In {"packingCount", "proface", "ample"}
+        For Each slot In {"packingCount", "proface", "ample", "CTBox"}
             Assert.Equal(before(slot) + 1, after(slot))
         Next
+
+        'today's row is read alone when another row follows it in the month's file
+        Dim month As String = IO.Path.Combine(BaseDir, "PackingCount", Format(Now, "yyyy_MM") & ".csv")
+        IO.File.AppendAllText(month, "2000-01-01," & String.Join(",", Enumerable.Repeat("7", 106)) & vbCrLf)
+        Assert.Equal(after, total())
+        Assert.Empty(Messages)
     End Sub
 End Class
