@@ -709,9 +709,10 @@ Partial Public Class mainForm
             MsgBox("눈가샷을 입력하여 주세요.", MsgBoxStyle.Exclamation)
         ElseIf txbLimit.Text.Replace(" ", "") = "" Then
             MsgBox("제한 수량을 입력하여 주세요.", MsgBoxStyle.Exclamation)
+        ElseIf Not IsNumeric(txbEvCount.Text) Or Not IsNumeric(txbLimit.Text) Then
+            MsgBox("수량을 숫자로 입력하여 주세요.", MsgBoxStyle.Exclamation)
         Else
-            ' Count and limit convert to Integer at this call. Non-numeric text throws here,
-            ' before any database work.
+            ' Count and limit convert to Integer at this call.
             If eventDBReg(txbEventName.Text, txbEvCode.Text, txbEvCount.Text, txbLimit.Text) Then
                 If dgvRefresh() Then
                     ' The event name and limit are kept, so more items can be added to the same

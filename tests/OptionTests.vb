@@ -72,6 +72,12 @@ Public Class OptionTests
             Ui.Run(Sub()
                        Main.txbEventName.Text = "EV11"
                        Main.txbEvCount.Text = "2"
+                       Main.txbLimit.Text = "다섯"
+                       Main.btnReg.PerformClick()
+                   End Sub)
+            Assert.Contains("수량을 숫자로 입력하여 주세요.", String.Join(" / ", Messages))
+            Ui.Run(Sub()
+                       Main.txbEvCount.Text = "2"
                        Main.txbLimit.Text = "5"
                        Main.btnReg.PerformClick()
                    End Sub)
