@@ -615,28 +615,31 @@ Partial Public Class mainForm
                 Else
                     Dim doc As Document = New Document
                     doc.Open(txblabelAd.Text)
-                    Dim setprint As Boolean = doc.SetPrinter(txbPrintName.Text, True)
-                    ' SetPrinter returning False stops the job before anything is printed.
-                    If setprint = False Then
-                        Call errorOut("인쇄오류")
-                        Call errorGen("프린터가 인쇄할 준비를 하지 못했습니다.")
-                        Return False
-                    Else
+                    Try
+                        Dim setprint As Boolean = doc.SetPrinter(txbPrintName.Text, True)
+                        ' SetPrinter returning False stops the job before anything is printed.
+                        If setprint = False Then
+                            Call errorOut("인쇄오류")
+                            Call errorGen("프린터가 인쇄할 준비를 하지 못했습니다.")
+                            Return False
+                        Else
 
-                        ' One print job per serial. The barcode object and the text object both
-                        ' receive the same serial.
-                        For Chk = 0 To printSerial.Length - 1
-                            doc.GetObject(txbBarValue.Text).Text = printSerial(Chk)
-                            doc.GetObject(txbtxtValue.Text).Text = printSerial(Chk)
+                            ' One print job per serial. The barcode object and the text object both
+                            ' receive the same serial.
+                            For Chk = 0 To printSerial.Length - 1
+                                doc.GetObject(txbBarValue.Text).Text = printSerial(Chk)
+                                doc.GetObject(txbtxtValue.Text).Text = printSerial(Chk)
 
-                            doc.StartPrint("", PrintOptionConstants.bpoDefault)
-                            doc.PrintOut(1, PrintOptionConstants.bpoDefault)
-                            doc.EndPrint()
-                        Next
+                                doc.StartPrint("", PrintOptionConstants.bpoDefault)
+                                doc.PrintOut(1, PrintOptionConstants.bpoDefault)
+                                doc.EndPrint()
+                            Next
+
+                            Return True
+                        End If
+                    Finally
                         doc.Close()
-
-                        Return True
-                    End If
+                    End Try
 
                 End If
             End If

@@ -58,9 +58,9 @@ Partial Public Class mainForm
                     ' Serials with no row in the product table add nothing, so the face and eye
                     ' lists can be shorter than the product list.
                     If DBQueryReader(DBCmd) Then
-                        ' Both lists grow together only while both already hold text; if either is
-                        ' empty, both restart from this row.
-                        If mainFace <> Nothing And mainEye <> Nothing Then
+                        ' Both lists grow together once either holds text, so an empty serial keeps
+                        ' its place.
+                        If mainFace <> Nothing Or mainEye <> Nothing Then
                             mainFace &= "," & sqlDataQuery(0)
                             mainEye &= "," & sqlDataQuery(1)
                         Else

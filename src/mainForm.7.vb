@@ -301,9 +301,9 @@ Partial Public Class mainForm
     'DB에서 패킹번호 존재 확인 기능 
     Private Function dbPackNumCompare(ByVal choiceNum As String) As Boolean
         DBCmd = "SELECT COUNT(PackingCode) FROM " & applySalesDB & " WHERE PackingCode = '" & sqlText(choiceNum) & "'"
-        ' Val turns a non-numeric result into 0, so a result that is not a number reads as no
-        ' duplicate.
-        If Val(DBQueryScalar(DBCmd)) > 0 Then
+        ' A failed query ("False") is refused like a duplicate.
+        Dim DBResult As String = DBQueryScalar(DBCmd)
+        If DBResult = "False" Or Val(DBResult) > 0 Then
             errorOut("등록오류")
             errorGen("중복된 패킹 코드가 존재합니다.")
             Return True
