@@ -5,7 +5,7 @@ Imports System.Text
 Imports Newtonsoft.Json.Linq
 
 'MES REST API 호출 모듈 (주소: App.config MesApiUrl)
-Module mesAPIMoudule
+Module mesAPIModule
 
     'MES 로그인 토큰 (로그인 전, 로그아웃 후에는 Nothing)
     Public userAccess As String

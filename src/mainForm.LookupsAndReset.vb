@@ -197,7 +197,7 @@ Partial Public Class mainForm
         ' VB's conversion produces.
         orderURL = "createdAtFrom=" & CType(mesDate, String) & "&" & "createdAtTo=" & CType(mesDate.AddDays(1), String)
 
-        Dim apiResultJson As String = mesAPIMoudule.apiRequest_GET(apiItemOutURL, orderURL)
+        Dim apiResultJson As String = mesAPIModule.apiRequest_GET(apiItemOutURL, orderURL)
 
         ' "-1" is the request's failure value, not JSON, so it is checked before parsing.
         If apiResultJson = "-1" Then
