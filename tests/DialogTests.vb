@@ -1,6 +1,6 @@
 Imports SalesPacking_MES_API_Project
 
-''' <summary>Jobs 10, 16 and 19 and the dialogs: the scale port, weighing, the day's counts and the invoice.</summary>
+''' <summary>The dialogs: the scale port, weighing, the day's counts and the invoice.</summary>
 Public Class DialogTests
     Private Const Slip As String = "OS261216-00030"
     Private Const Port As String = "/dev/ttyUSB7"
@@ -41,7 +41,7 @@ Public Class DialogTests
     End Function
 
     <Fact>
-    Public Sub Job10_ConnectsTheScalePortAtEachTypesSettings()
+    Public Sub ConnectsTheScalePortAtEachTypesSettings()
         Try
             Ui.Run(Sub()
                        Main.btnOption.PerformClick()
@@ -145,7 +145,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub Job19_Button1ShowsTheWeightDialogWithATargetOf50()
+    Public Sub Button1ShowsTheWeightDialogWithATargetOf50()
         Dim target As String = ""
         Ui.Run(Sub() Main.Button1.PerformClick(),
                Function(f)

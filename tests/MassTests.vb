@@ -1,4 +1,4 @@
-''' <summary>Jobs 7 and 8: mode 2 mass logistics and the weighing process.</summary>
+''' <summary>Mode 2 mass logistics and the weighing process.</summary>
 Public Class MassTests
     Private Const Slip As String = "OS261216-00010"
 
@@ -11,7 +11,7 @@ Public Class MassTests
     End Sub
 
     <Fact>
-    Public Sub Job7_RegistersEachFullSetAndEndsTheBatch()
+    Public Sub RegistersEachFullSetAndEndsTheBatch()
         Db.Cart("110007000001", 6000)
         Db.Cart("110007000002", 6000)
         Db.Cart("120007000003", 60000)
@@ -37,7 +37,7 @@ Public Class MassTests
         End Try
     End Sub
     <Fact>
-    Public Sub Job8_WeighsARegisteredSetOnceOnTheScale()
+    Public Sub WeighsARegisteredSetOnceOnTheScale()
         Db.Cart("110008000001", 6000)
         Db.Exec("INSERT INTO telranorTesterDB.telranorSalesPackingTbl (PackingCode,TargetWeight,ConnectPack,Pro_Face_Serial) VALUES ('110008000001',200,@p0,'110008000001')", Slip)
         Ui.Options(Sub()

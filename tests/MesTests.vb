@@ -1,6 +1,6 @@
 Imports Npgsql
 
-''' <summary>Jobs 14, 2 and 4 with the MES (its API stand-in and PostgreSQL tables), 15 and 11's approval.</summary>
+''' <summary>The MES login, slips loaded and registered through the MES (its API stand-in and PostgreSQL tables), the PC number lock and the approval for deleting all packing events.</summary>
 Public Class MesTests
     Private Const Slip As String = "OS261216-00001"
     'set by account when a refused dialog stayed open after its message
@@ -82,7 +82,7 @@ Public Class MesTests
     End Sub
 
     <Fact>
-    Public Sub Job14_LogsInToTheMesAndOut()
+    Public Sub LogsInToTheMesAndOut()
         Try
             Ui.Run(Sub() Main.btnLoginTest.PerformClick(), account("wrong"))
             Assert.True(stayed)
@@ -105,7 +105,7 @@ Public Class MesTests
     End Sub
 
     <Fact>
-    Public Sub Job2_LoadsTheSlipThroughTheMesApiAfterLogin()
+    Public Sub LoadsTheSlipThroughTheMesApiAfterLogin()
         Try
             apiOption(True)
             Ui.Expect("등록오류", Ui.Scan(Slip))
@@ -127,7 +127,7 @@ Public Class MesTests
     End Sub
 
     <Fact>
-    Public Sub Job2_LoadsTheSlipFromTheMesTables()
+    Public Sub LoadsTheSlipFromTheMesTables()
         Try
             apiOption(True, tables:=True)
             login()
@@ -146,7 +146,7 @@ Public Class MesTests
     End Sub
 
     <Fact>
-    Public Sub Job4_RegistersTheMesSlipAndPutsItsOutflows()
+    Public Sub RegistersTheMesSlipAndPutsItsOutflows()
         Db.Cart("110014000001", 6000)
         Try
             login()
@@ -173,7 +173,7 @@ Public Class MesTests
     End Sub
 
     <Fact>
-    Public Sub Job15_PcNumberLocksFreelyAndUnlocksOnlyWithApproval()
+    Public Sub PcNumberLocksFreelyAndUnlocksOnlyWithApproval()
         Assert.False(Main.txbPCNum.Enabled)
         Ui.Run(Sub() Ui.Raise(Main.lbPCNum, "OnDoubleClick"), account("wrong"))
         Assert.True(stayed)
@@ -189,7 +189,7 @@ Public Class MesTests
     End Sub
 
     <Fact>
-    Public Sub Job11_DeletesAllPackingEventsOnlyAfterApproval()
+    Public Sub DeletesAllPackingEventsOnlyAfterApproval()
         Db.Exec("INSERT INTO telranorTesterDB.telranorPackEvent (EventName,ItemCode,ItemCount,LimitCount) VALUES ('EV1','ITEM-F1',1,5),('EV2','ITEM-E1',1,5)")
         Dim deleteAll = Sub(password As String) Ui.Run(Sub()
                                                            Main.btnOption.PerformClick()

@@ -1,6 +1,6 @@
 Imports System.Threading
 
-''' <summary>Jobs 9, 11, 17 and 18: the options screen, the packing events admin, reset and scanner input.</summary>
+''' <summary>The options screen, the packing events admin, reset and scanner input.</summary>
 Public Class OptionTests
     Private Const Slip As String = "OS261216-00020"
     Private ReadOnly divide As String = IO.Path.Combine(BaseDir, "Config", "DivideConfig.ini")
@@ -25,7 +25,7 @@ Public Class OptionTests
     End Function
 
     <Fact>
-    Public Sub Job9_SavesTheChangedOptionsAndCancelThrowsThemAway()
+    Public Sub SavesTheChangedOptionsAndCancelThrowsThemAway()
         Dim before As String = savedPlus()
         Try
             Ui.Options(Sub() typePlus("77"))
@@ -53,7 +53,7 @@ Public Class OptionTests
     End Sub
 
     <Fact>
-    Public Sub Job11_SearchesRegistersAndDeletesPackingEvents()
+    Public Sub SearchesRegistersAndDeletesPackingEvents()
         Db.Exec("INSERT INTO telranorTesterDB.telranorPackEvent (EventName,ItemCode,ItemCount,LimitCount) VALUES ('EV-OLD','ITEM-E1',1,5)")
         Ui.Run(Sub() Main.btnOption.PerformClick())
         Try
@@ -101,7 +101,7 @@ Public Class OptionTests
     End Sub
 
     <Fact>
-    Public Sub Job17_ResetClearsTheLoadedSlip()
+    Public Sub ResetClearsTheLoadedSlip()
         Db.OrderRow(Slip, "ITEM-F1", 1, 6000, 0)
         Db.Cart("110017000001", 6000)
         Ui.Layout(slip:=True)
@@ -115,7 +115,7 @@ Public Class OptionTests
     End Sub
 
     <Fact>
-    Public Sub Job18_ScannerInputRunsOKAfterThePause()
+    Public Sub ScannerInputRunsOKAfterThePause()
         Db.OrderRow(Slip, "ITEM-F1", 2, 6000, 0)
         Db.Cart("110018000001", 6000)
         Ui.Layout(slip:=True)

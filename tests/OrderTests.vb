@@ -1,4 +1,4 @@
-''' <summary>Jobs 2 to 6: order slips, scans, registration, packing events and the limit count.</summary>
+''' <summary>Order slips, scans, registration, packing events and the limit count.</summary>
 Public Class OrderTests
     Private Const Slip As String = "OS261216-00001"
 
@@ -17,7 +17,7 @@ Public Class OrderTests
     End Function
 
     <Fact>
-    Public Sub Job2_LoadsTheSlipFromTheOrderTableAndRefusesBadCodes()
+    Public Sub LoadsTheSlipFromTheOrderTableAndRefusesBadCodes()
         Db.OrderRow(Slip, "ITEM-F1", 2, 6000, 0)
         Db.OrderRow(Slip, "ITEM-GEL", 1, 0, 0)
         Db.OrderRow("OS261216-00002", "ITEM-F1", 1, 6000, 0, "release")
@@ -38,7 +38,7 @@ Public Class OrderTests
     End Sub
 
     <Fact>
-    Public Sub Job3_CountsGoodSerialsAndPartsAndRefusesTheOthers()
+    Public Sub CountsGoodSerialsAndPartsAndRefusesTheOthers()
         Db.OrderRow(Slip, "ITEM-F1", 2, 6000, 0)
         Db.OrderRow(Slip, "ITEM-GEL", 1, 0, 0)
         Db.Cart("110000000001", 6000)
@@ -61,7 +61,7 @@ Public Class OrderTests
     End Sub
 
     <Fact>
-    Public Sub Job4_RegistersTheFinishedPackingWithItsInvoice()
+    Public Sub RegistersTheFinishedPackingWithItsInvoice()
         Db.OrderRow(Slip, "ITEM-F1", 1, 6000, 0)
         Db.OrderRow(Slip, "ITEM-GEL", 1, 0, 0)
         Db.Cart("110004000001", 6000)
@@ -89,7 +89,7 @@ Public Class OrderTests
     End Sub
 
     <Fact>
-    Public Sub Job5_PacksTheChosenPackingEvent()
+    Public Sub PacksTheChosenPackingEvent()
         Db.Exec("INSERT INTO telranorTesterDB.telranorPackEvent (EventName,ItemCode,ItemCount,LimitCount) VALUES ('EV1','ITEM-F1',1,5)")
         Db.Cart("110005000001", 6000)
         Ui.Options(Sub() Main.rdbNew.PerformClick())
@@ -104,7 +104,7 @@ Public Class OrderTests
     End Sub
 
     <Fact>
-    Public Sub Job6_LimitCountCountsDownAndADuplicateIsCleared()
+    Public Sub LimitCountCountsDownAndADuplicateIsCleared()
         Db.Exec("INSERT INTO telranorTesterDB.telranorPackEvent (EventName,ItemCode,ItemCount,LimitCount) VALUES ('EV1','ITEM-F1',1,5)")
         Db.Cart("110006000001", 6000)
         Ui.Options(Sub()

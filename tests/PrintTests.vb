@@ -1,6 +1,6 @@
 Imports System.Diagnostics
 
-''' <summary>Jobs 12 and 13: the printer setup and the Zebra and Brother labels of a packing, on this machine's CUPS queues.</summary>
+''' <summary>The printer setup and the Zebra and Brother labels of a packing, on this machine's CUPS queues.</summary>
 Public Class PrintTests
     Implements IDisposable
     Private Const Zebra As String = "ZDesigner_ZD421"
@@ -83,7 +83,7 @@ Public Class PrintTests
     End Sub
 
     <Fact>
-    Public Sub Job12_ListsThePrintersPicksALabelPrinterAndSavesIt()
+    Public Sub ListsThePrintersPicksALabelPrinterAndSavesIt()
         cups("lpadmin", "-p Office_Laser -E -v file:///dev/null -P /etc/cups/label-raw.ppd")
         Ui.Run(Sub() Main.btnOption.PerformClick())
         Ui.Run(Sub() Main.btnPrint.PerformClick())
@@ -117,7 +117,7 @@ Public Class PrintTests
     End Sub
 
     <Fact>
-    Public Sub Job13_PrintsAZebraLabelForEachSerialOfThePacking()
+    Public Sub PrintsAZebraLabelForEachSerialOfThePacking()
         printer(Zebra)
         Dim before As Integer() = jobIds(Zebra)
         pack("110013000001", "110013000002")
@@ -129,7 +129,7 @@ Public Class PrintTests
     End Sub
 
     <Fact>
-    Public Sub Job13_BrotherLabelsCarryTheSerialAndAnOfflinePrinterIsRefused()
+    Public Sub BrotherLabelsCarryTheSerialAndAnOfflinePrinterIsRefused()
         Dim label As String = IO.Path.Combine(BaseDir, "Config", "serial.lbx")
         IO.File.WriteAllText(label, "barcode" & vbLf & "serial" & vbLf)
         printer(Brother, label)

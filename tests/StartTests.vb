@@ -1,7 +1,7 @@
-''' <summary>Job 1: the program's start (mainForm's Load).</summary>
+''' <summary>The program's start (mainForm's Load).</summary>
 Public Class StartTests
     <Fact>
-    Public Sub Job1_StartReadsTheSettingsThePackingEventsAndTodaysTotals()
+    Public Sub StartReadsTheSettingsThePackingEventsAndTodaysTotals()
         Db.Reset()
         'EV-X's item is in neither item table, so the join leaves it out
         Db.Exec("INSERT INTO telranorTesterDB.telranorPackEvent (EventName,ItemCode,ItemCount,LimitCount) " &
