@@ -249,13 +249,13 @@ Partial Public Class mainForm
 
 
     Private Function MasCodeParsing() As String
-        If playCode.Length >= 14 Then
-            If InStr(1, playCode, codeState(0), vbBinaryCompare) > 0 Then Return "ERPORDER" 'ERP 주문
-            If InStr(1, playCode, codeState(1), vbBinaryCompare) > 0 Then Return "MESORDER" 'MES 주문
+        If playCode.Length >= stateLength Then
+            If InStr(1, playCode, codeState(codeStateList.ERP), vbBinaryCompare) > 0 Then Return "ERPORDER" 'ERP 주문
+            If InStr(1, playCode, codeState(codeStateList.MES), vbBinaryCompare) > 0 Then Return "MESORDER" 'MES 주문
             Return "NONORDER"
         End If
-        If playCode.Length = 12 Then Return "PRODSCAN" '제품 시리얼 번호 스캔
-        If playCode.Length > 8 Then Return "COMSCAN" '구성품 스캔
+        If playCode.Length = prodCodeLength Then Return "PRODSCAN" '제품 시리얼 번호 스캔
+        If playCode.Length > comCodeLength Then Return "COMSCAN" '구성품 스캔
         Return "NONPACK"
     End Function
     Private Function MasWorkCheck() As Boolean
@@ -458,7 +458,7 @@ Partial Public Class mainForm
             If rdbMode2.Checked And rdbNew.Checked Then
                 playCode = txbProdSN.Text
                 If MasPlayFunc() Then
-                    If playCode.Length < 14 Then
+                    If playCode.Length < stateLength Then
                         If nowFullCount = tgtFullCount Then
                             If targetDeviceCount = nowDeviceCount Then
                                 saveStart()
@@ -505,7 +505,7 @@ Partial Public Class mainForm
 
                 End If
                 If packingRun() Then
-                    If playCode.Length < 14 Then
+                    If playCode.Length < stateLength Then
                         If nowFullCount = tgtFullCount Then
                             If chbUseBarcode.Checked Then
                                 saveStart()

@@ -220,12 +220,12 @@ Partial Public Class mainForm
     Private Function mesDateSet() As Boolean
         Dim dateCount As String = playCode
 
-        If UBound(Split(dateCount, codeState(1))) > 0 Then
+        If UBound(Split(dateCount, codeState(codeStateList.MES))) > 0 Then
             If UBound(Split(dateCount, "-")) > 0 Then
                 ' The length assumes the MES identifier starts at position 1. For example, a
                 ' 2-character identifier and "-" at position 9 give 9 - 2 - 1 = 6 characters from
                 ' position 3.
-                Dim yearNum As String = Mid(dateCount, InStr(dateCount, codeState(1)) + codeState(1).Length, InStr(dateCount, "-") - codeState(1).Length - 1)
+                Dim yearNum As String = Mid(dateCount, InStr(dateCount, codeState(codeStateList.MES)) + codeState(codeStateList.MES).Length, InStr(dateCount, "-") - codeState(codeStateList.MES).Length - 1)
                 ' Only six digits read as YYMMDD are accepted, and "20" is prefixed to the year.
                 ' Digits that are not a date make Convert.ToDateTime throw, and this method does
                 ' not catch it.
@@ -536,7 +536,7 @@ Partial Public Class mainForm
                         dataCnt = 5 '레이아웃 맞추기
                     Else
                         If CTCount = 0 Then
-                            dataCnt += 50 + 10
+                            dataCnt += prodInfoHeight + locplus
                         End If
                     End If
 
@@ -548,7 +548,7 @@ Partial Public Class mainForm
 
                     With dynamTB
                         .Font = New Font("한컴 고딕", 28, FontStyle.Bold)
-                        .Size = New Size(prodInfoWidth(CTCount), 50)
+                        .Size = New Size(prodInfoWidth(CTCount), prodInfoHeight)
                         .Location = New Point(prodInfoRow(CTCount), dataCnt)
 
                         If CTCount = 0 Or CTCount = 1 Then

@@ -433,8 +433,8 @@ Partial Public Class mainForm
             Call loadConfig(i)
         Next
         '구분 코드는 불러온 설정값으로 판별
-        codeState(0) = txbIdenERP.Text
-        codeState(1) = txbIdenMES.Text
+        codeState(codeStateList.ERP) = txbIdenERP.Text
+        codeState(codeStateList.MES) = txbIdenMES.Text
         Call autotitleUpdate()
         Call modeUpdate(sender, e)
     End Sub

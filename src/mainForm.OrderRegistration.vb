@@ -416,7 +416,7 @@ Partial Public Class mainForm
             End If
             ' Only a 12-character value is used as the packing number. If the smallest numeric
             ' serial is shorter, the order code is used even when a 12-digit serial exists.
-            If firstNum.Length = 12 Then
+            If firstNum.Length = prodCodeLength Then
                 Return firstNum
             Else
                 Return orderCode
@@ -470,7 +470,7 @@ Partial Public Class mainForm
     '스캔하는 코드에 대한 검증 및 구분하는 기능
     Private Function codeParsing() As String
         Try
-            If playCode.Length >= 14 Then
+            If playCode.Length >= stateLength Then
                 setCodeUse = False
                 ' The mode check runs before nowFullCount is reset, so a rejected code leaves the
                 ' counter as it was.
@@ -480,11 +480,11 @@ Partial Public Class mainForm
                     End If
                 End If
                 nowFullCount = 0
-                ' codeState(0) is tested first, so a code containing both markers is treated as
+                ' The ERP marker is tested first, so a code containing both markers is treated as
                 ' ERP.
-                If InStr(1, playCode, codeState(0)) > 0 Then
+                If InStr(1, playCode, codeState(codeStateList.ERP)) > 0 Then
                     Return "ERPORDER"
-                ElseIf InStr(1, playCode, codeState(1)) > 0 Then
+                ElseIf InStr(1, playCode, codeState(codeStateList.MES)) > 0 Then
                     Return "MESORDER"
                 Else
                     Return "NONORDER"
@@ -493,9 +493,9 @@ Partial Public Class mainForm
                 ' Short codes are accepted only while an order is open. "pack" is 4 characters, so
                 ' during an order it is rejected as a length error.
                 If orderSwitch = True Then
-                    If playCode.Length = 12 Then
+                    If playCode.Length = prodCodeLength Then
                         Return "PRODSCAN"
-                    ElseIf playCode.Length > 8 Then
+                    ElseIf playCode.Length > comCodeLength Then
                         Return "COMSCAN"
                     Else
                         Return "LENGTHERROR"

@@ -36,10 +36,6 @@ Partial Public Class mainForm
 
     'PROD ROW DATA
     Private Const prodInfoStartCol As Short = 5
-    ''' <summary>
-    ''' Multiplying this by a Short row count stays Short; 50 × 655 = 32,750 fits, but 50 × 656 =
-    ''' 32,800 exceeds Short.MaxValue (32,767) and throws OverflowException.
-    ''' </summary>
     Private Const prodInfoHeight As Short = 50
     Private Const locplus As Short = 10
 
