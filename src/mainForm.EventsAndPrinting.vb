@@ -196,10 +196,10 @@ Partial Public Class mainForm
 
     Private Sub btnChange_Click(sender As Object, e As EventArgs) Handles btnChange.Click
         If rdbMode2.Checked Then
-            Call loadConfig(4)
+            Call loadConfig(saveList.lastCount)
         Else
             ' Toggles the layout: False switches to packing, True switches to logistics. In
-            ' automated mode the button reloads the count through loadConfig(4) instead.
+            ' automated mode the button reloads the count through loadConfig(saveList.lastCount) instead.
             If modeSwitch = False Then
                 Call packFormSetting()
             Else
@@ -512,9 +512,9 @@ Partial Public Class mainForm
     End Sub
 
     Private Sub btnPrintSave_Click(sender As Object, e As EventArgs) Handles btnPrintSave.Click
-        Call saveConfig(3)
+        Call saveConfig(saveList.print)
         MsgBox("저장을 완료하였습니다.", vbInformation)
-        ' printChange marks unsaved printer settings and is cleared only after saveConfig(3).
+        ' printChange marks unsaved printer settings and is cleared only after saveConfig(saveList.print).
         printChange = False
     End Sub
 

@@ -48,7 +48,7 @@ Partial Public Class mainForm
     Dim ConnectPair() As String
 
     'Save Command
-    Dim saveCommand(5) As String
+    Dim saveCommand(saveList.maxSave) As String
 
     '설정 확인
     Dim textChange As Boolean = False
@@ -104,7 +104,7 @@ Partial Public Class mainForm
         dgvRefresh()
         fullLoad(sender, e)
         If rdbMode2.Checked = True Then
-            loadConfig(4)
+            loadConfig(saveList.lastCount)
         End If
         countView()
         eventRelease()

@@ -716,30 +716,30 @@ Partial Public Class mainForm
         prodInfoRow(1) = 718
         prodInfoRow(2) = 828
 
-        saveCommand(1) = "ComportConfig"
-        saveCommand(0) = "CheckConfig"
-        saveCommand(2) = "DivideConfig"
-        saveCommand(3) = "PrintConfig"
-        saveCommand(4) = "CountBackUp"
+        saveCommand(saveList.comport) = "ComportConfig"
+        saveCommand(saveList.ckbData) = "CheckConfig"
+        saveCommand(saveList.divideCode) = "DivideConfig"
+        saveCommand(saveList.print) = "PrintConfig"
+        saveCommand(saveList.lastCount) = "CountBackUp"
 
-        optionCkb(0) = ckbWeight
-        optionCkb(1) = chbUseBarcode
-        optionCkb(2) = ckbPrinter
-        optionCkb(3) = ckbAPIuse
+        optionCkb(optionCkbList.weight) = ckbWeight
+        optionCkb(optionCkbList.barcode) = chbUseBarcode
+        optionCkb(optionCkbList.printer) = ckbPrinter
+        optionCkb(optionCkbList.api) = ckbAPIuse
 
-        optionTxb(0) = txbPCNum
-        optionTxb(1) = txbIdenERP
-        optionTxb(2) = txbIdenMES
-        optionTxb(3) = txbWeightPlus
-        optionTxb(4) = txbWeightMinus
-        optionTxb(5) = txbAutoCount
+        optionTxb(optionTxbList.comCode) = txbPCNum
+        optionTxb(optionTxbList.erpCode) = txbIdenERP
+        optionTxb(optionTxbList.mesCode) = txbIdenMES
+        optionTxb(optionTxbList.weightPlus) = txbWeightPlus
+        optionTxb(optionTxbList.weightMinus) = txbWeightMinus
+        optionTxb(optionTxbList.autoCount) = txbAutoCount
 
-        optionprint(0) = txbPrintName
-        optionprint(1) = txblabelAd
-        optionprint(2) = txbBarValue
-        optionprint(3) = txbtxtValue
-        optionprint(4) = txblaBro
-        optionprint(5) = txblaZeb
+        optionprint(printTxbList.name) = txbPrintName
+        optionprint(printTxbList.label) = txblabelAd
+        optionprint(printTxbList.barcode) = txbBarValue
+        optionprint(printTxbList.text) = txbtxtValue
+        optionprint(printTxbList.labro) = txblaBro
+        optionprint(printTxbList.lazeb) = txblaZeb
 
         countDBCommand()
 

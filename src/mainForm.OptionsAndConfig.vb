@@ -130,7 +130,7 @@ Partial Public Class mainForm
                 If MsgBox("변경된 정보가 존재합니다. 저장하시겠습니까?", vbOKCancel + vbCritical + vbQuestion) = MsgBoxResult.Ok Then
                     ' Only types 0 to 3 are saved here. The auto count (type 4) is written
                     ' elsewhere.
-                    For i As Integer = 0 To 3
+                    For i As Integer = saveList.ckbData To saveList.print
                         Call saveConfig(i)
                     Next
                 End If
@@ -203,7 +203,7 @@ Partial Public Class mainForm
 
             cmdSerial.Text = "스캔"
             ' The mode file, which carries the port name, is written whatever openSerial returned.
-            Call saveConfig(1)
+            Call saveConfig(saveList.comport)
         End If
     End Sub
     '시리얼포트 재연결
@@ -353,7 +353,7 @@ Partial Public Class mainForm
             Dim cashNum As Int16
             Dim paperNum As Int16
             Select Case saveType
-                Case 1
+                Case saveList.comport
 
                     ' Value 2, meaning neither mode radio is checked, is written but read back as
                     ' Mode1.
@@ -389,13 +389,13 @@ Partial Public Class mainForm
                     End If
                     '시리얼명^모드값(num)^모드버전(num)^무게감설정
                     savedata = cboComPort.SelectedItem & "^" & modeNum & "^" & verNum & "^" & weightNum & "^" & sqlNum & "^" & cashNum
-                Case 0
+                Case saveList.ckbData
                     '환경설정
-                    savedata = optionCkb(0).Checked & "^" & optionCkb(1).Checked & "^" & optionCkb(2).Checked & "^" & optionCkb(3).Checked
-                Case 2
+                    savedata = optionCkb(optionCkbList.weight).Checked & "^" & optionCkb(optionCkbList.barcode).Checked & "^" & optionCkb(optionCkbList.printer).Checked & "^" & optionCkb(optionCkbList.api).Checked
+                Case saveList.divideCode
                     '세션변수
                     savedata = txbPCNum.Text & "^" & txbIdenERP.Text & "^" & txbIdenMES.Text & "^" & txbWeightPlus.Text & "^" & txbWeightMinus.Text & "^" & txbAutoCount.Text
-                Case 3
+                Case saveList.print
                     '프린터
                     If Me.rdbPaper20.Checked Then
                         paperNum = 0
@@ -403,7 +403,7 @@ Partial Public Class mainForm
                     End If
                     '봉인-이름^출력시 라벨명칭^바코드 열-값번호^텍스트 열-값번호^브로레이블명-값번호^지브라레이블명-값번호^출력결과지크기
                     savedata = txbPrintName.Text & "^" & txblabelAd.Text & "^" & txbBarValue.Text & "^" & txbtxtValue.Text & "^" & txblaBro.Text & "^" & txblaZeb.Text & "^" & paperNum
-                Case 4
+                Case saveList.lastCount
                     '오토카운트
                     savedata = autoCount
                 Case Else
@@ -429,7 +429,7 @@ Partial Public Class mainForm
         ' Types load in index order. Type 0 sets the option checkboxes and enables or disables the
         ' weight radios before type 1 sets those radios. autotitleUpdate and modeUpdate run last,
         ' so they see the loaded values.
-        For i As Integer = 0 To 3
+        For i As Integer = saveList.ckbData To saveList.print
             Call loadConfig(i)
         Next
         '구분 코드는 불러온 설정값으로 판별
@@ -455,7 +455,7 @@ Partial Public Class mainForm
                 ' A missing or empty file leaves every control as it was.
                 If readdata <> Nothing Or readdata <> "" Then
                     Select Case saveType 'CONFIG 저장 타입별 저장 방식 순서
-                        Case 0
+                        Case saveList.ckbData
                             '환경설정
                             oolength = UBound(Strings.Split(readdata, "^"))
                             ' A file with no "^" is ignored for this type.
@@ -472,13 +472,13 @@ Partial Public Class mainForm
                                 Next
                             End If
 
-                            If optionCkb(3).Checked Then
+                            If optionCkb(optionCkbList.api).Checked Then
                                 gbMesDb.Enabled = True
                             Else
                                 gbMesDb.Enabled = False
                             End If
 
-                            If optionCkb(0).Checked = False Then
+                            If optionCkb(optionCkbList.weight).Checked = False Then
                                 ' weight 비활성화 시 관련 라디오버튼들의 체크 해제
                                 rdbWeightAuto.Checked = False
                                 rdbWeightCAS.Checked = False
@@ -494,7 +494,7 @@ Partial Public Class mainForm
                                 rdbWeightQW.Enabled = True
                             End If
 
-                        Case 1
+                        Case saveList.comport
 
                             ' oolength is the number of "^" separators, so a file with six fields
                             ' gives 5. Each pass takes the text before the first "^", and the last
@@ -604,7 +604,7 @@ Partial Public Class mainForm
                                 End If
                             End If
 
-                        Case 2
+                        Case saveList.divideCode
                             '세션변수
                             oolength = UBound(Strings.Split(readdata, "^"))
                             If oolength > 0 Then
@@ -613,13 +613,13 @@ Partial Public Class mainForm
                                         optionTxb(i).Text = readdata
                                     Else
                                         ' Fields go to optionTxb by position, so its order must
-                                        ' match the save order in saveConfig Case 2.
+                                        ' match the save order in saveConfig Case saveList.divideCode.
                                         optionTxb(i).Text = Mid(readdata, 1, InStr(readdata, "^") - 1)
                                         readdata = Mid(readdata, InStr(readdata, "^") + 1, readdata.Length)
                                     End If
                                 Next
                             End If
-                        Case 3
+                        Case saveList.print
                             '프린터
                             oolength = UBound(Strings.Split(readdata, "^"))
                             If oolength > 0 Then
@@ -636,13 +636,13 @@ Partial Public Class mainForm
                                         End If
                                     Else
                                         ' Fields go to optionprint by position, so its order must
-                                        ' match the save order in saveConfig Case 3.
+                                        ' match the save order in saveConfig Case saveList.print.
                                         optionprint(i).Text = Mid(readdata, 1, InStr(readdata, "^") - 1)
                                         readdata = Mid(readdata, InStr(readdata, "^") + 1, readdata.Length)
                                     End If
                                 Next
                             End If
-                        Case 4
+                        Case saveList.lastCount
                             '오토카운트
                             If readdata = "" Then
                                 If txbAutoCount.Text.Replace(" ", "") = "" Then

@@ -274,9 +274,9 @@ Partial Public Class mainForm
         End If
         If rdbMode2.Checked Then
             ' Reached only when every save succeeded. An autoCount of 120 becomes 119, is stored
-            ' through saveConfig(4), and is shown as the next packing number.
+            ' through saveConfig(saveList.lastCount), and is shown as the next packing number.
             autoCount -= 1
-            saveConfig(4)
+            saveConfig(saveList.lastCount)
             txbPacking.Text = autoCount
         End If
         Return True
