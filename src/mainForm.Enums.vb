@@ -107,7 +107,7 @@ Partial Public Class mainForm
         id
         itemcount
         regDate
-        accuount
+        account
         code
         name
 

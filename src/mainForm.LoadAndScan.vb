@@ -593,8 +593,8 @@ Partial Public Class mainForm
                 For i = 0 To pgDataQuery.Length - 1
                     apiData(i) = pgDataQuery(i)
                 Next i
-                If apiData(7) = "0" Then
-                    apiData(7) = String.Empty
+                If apiData(apiDataList.refer) = "0" Then
+                    apiData(apiDataList.refer) = String.Empty
                 End If
                 Return True
 
@@ -671,8 +671,8 @@ Partial Public Class mainForm
         DBCmd = "SELECT Orderer_Name,Phone_Number FROM " & applyOrderDB & " WHERE Order_Code = @p0 GROUP BY Order_Code"
         If DBQueryReader(DBCmd, playCode) Then
             If sqlDataQuery.Length = 2 Then
-                apiData(4) = sqlDataQuery(0)
-                apiData(5) = sqlDataQuery(1)
+                apiData(apiDataList.ordererName) = sqlDataQuery(0)
+                apiData(apiDataList.phone) = sqlDataQuery(1)
             Else
                 errorOut("데이터오류")
                 errorGen("서로 다른 데이터가 존재합니다.")

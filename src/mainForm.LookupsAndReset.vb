@@ -280,9 +280,9 @@ Partial Public Class mainForm
             ReDim apiData(0 To 8)
 
             Jobj = JObject.Parse(pData)
-            ' apiCommand(6) ("code") is reused as the response status key, the order-sheet code,
+            ' parsingCode.code ("code") is reused as the response status key, the order-sheet code,
             ' the partner code and the item code.
-            pData = Jobj.SelectToken(apiCommand(6)).ToString
+            pData = Jobj.SelectToken(apiCommand(parsingCode.code)).ToString
 
             If pData <> "SUCCESS" Then
                 errorOut("등록오류")
@@ -290,9 +290,9 @@ Partial Public Class mainForm
                 Return True
             End If
 
-            pData = Jobj.SelectToken(apiCommand(0)).ToString
+            pData = Jobj.SelectToken(apiCommand(parsingCode.data)).ToString
             Jobj = JObject.Parse(pData)
-            pData = Jobj.SelectToken(apiCommand(1)).ToString
+            pData = Jobj.SelectToken(apiCommand(parsingCode.row)).ToString
 
             If pData = "[]" Then
                 errorOut("MES오류")
@@ -303,51 +303,51 @@ Partial Public Class mainForm
             Jobj_Array = JArray.Parse(pData)
 
             For apiArrayCount As Integer = 0 To Jobj_Array.Count - 1
-                tmpData = Jobj_Array(apiArrayCount)(apiCommand(8)).ToString '상세품목 데이터를 가져옴
+                tmpData = Jobj_Array(apiArrayCount)(apiCommand(parsingCode.orderDetail)).ToString '상세품목 데이터를 가져옴
 
                 '취소상태가 아닐 경우
-                If (Jobj_Array(apiArrayCount)(apiCommand(17)).ToString) <> "canceled" Then
+                If (Jobj_Array(apiArrayCount)(apiCommand(parsingCode.state)).ToString) <> "canceled" Then
 
                     ' A JSON null reads as empty text, and Nothing equals "" in VB string
                     ' comparison, so rows without a detail are skipped.
                     If tmpData <> Nothing Then '상세품목이 null이 아니면
                         Jobj = JObject.Parse(tmpData)
-                        tmpData = Jobj.SelectToken(apiCommand(9)).ToString '주문서 데이터를 가져옴
+                        tmpData = Jobj.SelectToken(apiCommand(parsingCode.orderSheet)).ToString '주문서 데이터를 가져옴
                         Jobj = JObject.Parse(tmpData)
-                        pData = Jobj.SelectToken(apiCommand(6)).ToString '주문서코드를 가져옴
+                        pData = Jobj.SelectToken(apiCommand(parsingCode.code)).ToString '주문서코드를 가져옴
 
                         '현재 스캔한 코드에 대한 주문서 코드와 같은 데이터일 경우
                         If playCode = pData Then
                             '주문서코드가 같으면 우선 배열 갯수 증가
                             ReDim Preserve prodArray(0 To 10, 0 To pListCount)
                             '주문상세 고유 ID + 상세품목정보API 정보 설정
-                            prodArray(10, pListCount) = Jobj_Array(apiArrayCount)(apiCommand(2)).ToString   '주문상세 고유 ID
+                            prodArray(10, pListCount) = Jobj_Array(apiArrayCount)(apiCommand(parsingCode.id)).ToString   '주문상세 고유 ID
                             ' Header fields in apiData are overwritten by each matching row, so
                             ' the last matching row's values remain.
-                            apiData(7) = Jobj_Array(apiArrayCount)(apiCommand(15)).ToString                      '요청사항
-                            apiData(3) = Jobj.SelectToken(apiCommand(10)).ToString          '거래처 ID
-                            apiData(4) = Jobj.SelectToken(apiCommand(11)).ToString          '수령주체 이름
-                            apiData(5) = Jobj.SelectToken(apiCommand(12)).ToString          '수령주체 휴대폰
-                            apiData(6) = Jobj.SelectToken(apiCommand(13)).ToString          '배송주소 우편번호
-                            apiData(8) = Jobj.SelectToken(apiCommand(14)).ToString          '배송주소
-                            prodArray(2, pListCount) = Jobj_Array(apiArrayCount)(apiCommand(3)).ToString    '출고예정수량 설정
-                            apiData(0) = Jobj_Array(apiArrayCount)(apiCommand(4)).ToString  '주문예정일시
-                            tmp3Data = Jobj_Array(apiArrayCount)(apiCommand(5)).ToString   '거래처
+                            apiData(apiDataList.refer) = Jobj_Array(apiArrayCount)(apiCommand(parsingCode.refer)).ToString                      '요청사항
+                            apiData(apiDataList.ordererCode) = Jobj.SelectToken(apiCommand(parsingCode.ordererCode)).ToString          '거래처 ID
+                            apiData(apiDataList.ordererName) = Jobj.SelectToken(apiCommand(parsingCode.ordererName)).ToString          '수령주체 이름
+                            apiData(apiDataList.phone) = Jobj.SelectToken(apiCommand(parsingCode.phone)).ToString          '수령주체 휴대폰
+                            apiData(apiDataList.zip) = Jobj.SelectToken(apiCommand(parsingCode.zip)).ToString          '배송주소 우편번호
+                            apiData(apiDataList.address) = Jobj.SelectToken(apiCommand(parsingCode.address)).ToString          '배송주소
+                            prodArray(2, pListCount) = Jobj_Array(apiArrayCount)(apiCommand(parsingCode.itemcount)).ToString    '출고예정수량 설정
+                            apiData(apiDataList.regData) = Jobj_Array(apiArrayCount)(apiCommand(parsingCode.regDate)).ToString  '주문예정일시
+                            tmp3Data = Jobj_Array(apiArrayCount)(apiCommand(parsingCode.account)).ToString   '거래처
 
                             If tmp3Data <> Nothing Then '거래처 => code name
                                 Jobj3 = JObject.Parse(tmp3Data)
-                                apiData(1) = Jobj3.SelectToken(apiCommand(6)).ToString
-                                apiData(2) = Jobj3.SelectToken(apiCommand(7)).ToString
+                                apiData(apiDataList.accountCode) = Jobj3.SelectToken(apiCommand(parsingCode.code)).ToString
+                                apiData(apiDataList.accountName) = Jobj3.SelectToken(apiCommand(parsingCode.name)).ToString
                             Else
-                                apiData(1) = String.Empty
-                                apiData(2) = String.Empty
+                                apiData(apiDataList.accountCode) = String.Empty
+                                apiData(apiDataList.accountName) = String.Empty
                             End If
 
-                            tmp2Data = Jobj_Array(apiArrayCount)(apiCommand(16)).ToString '제품 리스트 데이터를 가져옴
+                            tmp2Data = Jobj_Array(apiArrayCount)(apiCommand(parsingCode.item)).ToString '제품 리스트 데이터를 가져옴
                             If tmp2Data <> Nothing Then '제품리스트가 null이 아니면
                                 Jobj2 = JObject.Parse(tmp2Data)
-                                prodArray(0, pListCount) = Jobj2.SelectToken(apiCommand(6)).ToString  '제품 코드 설정
-                                prodArray(1, pListCount) = Jobj2.SelectToken(apiCommand(7)).ToString  '제품 명칭 설정
+                                prodArray(0, pListCount) = Jobj2.SelectToken(apiCommand(parsingCode.code)).ToString  '제품 코드 설정
+                                prodArray(1, pListCount) = Jobj2.SelectToken(apiCommand(parsingCode.name)).ToString  '제품 명칭 설정
                             Else
                                 errorOut("등록오류")
                                 errorGen("등록 데이터 중 제품이 등록되어 있지 않는 항목이 존재합니다.")
@@ -679,29 +679,29 @@ Partial Public Class mainForm
     Private Sub varDataSetting()
 
         ' The index-to-key mapping must match the apiCommand indexes used in mesParsing.
-        apiCommand(0) = "data"
-        apiCommand(1) = "rows"
-        apiCommand(2) = "id"
-        apiCommand(3) = "expectedOutCount"
-        apiCommand(4) = "createdAt"
-        apiCommand(5) = "Partner"
-        apiCommand(6) = "code"
-        apiCommand(7) = "name"
-        apiCommand(8) = "OrderDetail"
-        apiCommand(9) = "OrderSheet"
+        apiCommand(parsingCode.data) = "data"
+        apiCommand(parsingCode.row) = "rows"
+        apiCommand(parsingCode.id) = "id"
+        apiCommand(parsingCode.itemcount) = "expectedOutCount"
+        apiCommand(parsingCode.regDate) = "createdAt"
+        apiCommand(parsingCode.account) = "Partner"
+        apiCommand(parsingCode.code) = "code"
+        apiCommand(parsingCode.name) = "name"
+        apiCommand(parsingCode.orderDetail) = "OrderDetail"
+        apiCommand(parsingCode.orderSheet) = "OrderSheet"
 
-        apiCommand(10) = "customerId"
-        apiCommand(11) = "receiverName"
-        apiCommand(12) = "receiverPhoneNumber"
-        apiCommand(13) = "receiverZipCode"
-        apiCommand(15) = "description"
-        apiCommand(14) = "receiverAddress"
-        apiCommand(16) = "Item"
-        apiCommand(17) = "state"
+        apiCommand(parsingCode.ordererCode) = "customerId"
+        apiCommand(parsingCode.ordererName) = "receiverName"
+        apiCommand(parsingCode.phone) = "receiverPhoneNumber"
+        apiCommand(parsingCode.zip) = "receiverZipCode"
+        apiCommand(parsingCode.refer) = "description"
+        apiCommand(parsingCode.address) = "receiverAddress"
+        apiCommand(parsingCode.item) = "Item"
+        apiCommand(parsingCode.state) = "state"
 
-        itemCommand(0) = "code"
-        itemCommand(1) = "name"
-        itemCommand(2) = "expectedOutCount"
+        itemCommand(directData.code) = "code"
+        itemCommand(directData.name) = "name"
+        itemCommand(directData.count) = "expectedOutCount"
 
         txbNameSelect(0) = "txbProdName"
         txbNameSelect(1) = "txbProdCountB"

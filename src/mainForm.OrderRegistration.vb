@@ -21,16 +21,15 @@ Partial Public Class mainForm
                 '로그인을 한 경우
                 If loginForm.loginUse And ckbAPIuse.Checked = True Then
 
-                    ' Keeps only the text before the first space of apiData(0). With no space, Mid
+                    ' Keeps only the text before the first space of the regData field. With no space, Mid
                     ' gets a length of -1 and throws, which the Catch reports as a failure. A
                     ' second call on an already cut value has no space left.
-                    apiData(0) = Mid(apiData(0), 1, InStr(apiData(0), " ") - 1)
+                    apiData(apiDataList.regData) = Mid(apiData(apiDataList.regData), 1, InStr(apiData(apiDataList.regData), " ") - 1)
 
                     For i As Integer = 0 To prodArray.GetLength(1) - 1
-                        ' apiData(4) fills both Orderer_Name and Receiver_Name, and apiData(7) is
-                        ' not used.
+                        ' ordererName fills both Orderer_Name and Receiver_Name, and refer is not used.
                         DBCmd = "INSERT INTO " & applyOrderDB & "(DATETIME,Order_Code,DATE,Account_Code,Account_Name,Orderer_Code,Orderer_Name,Receiver_Name,Phone_Number,ZipCode,Address,Shipment_Date,Item_Code,Item_Name,Item_Count,Apply_Face,Apply_Eye,Invoice_Number,Packing_Code,Serial_Number,release_state) " &
-                        "VALUE(Now(),'" & sqlText(orderCode) & "','" & sqlText(apiData(0)) & "','" & sqlText(apiData(1)) & "','" & sqlText(apiData(2)) & "','" & sqlText(apiData(3)) & "','" & sqlText(apiData(4)) & "','" & sqlText(apiData(4)) & "','" & sqlText(apiData(5)) & "','" & sqlText(apiData(6)) & "','" & sqlText(apiData(8)) & "','" & nowDate & "','" & sqlText(prodArray(0, i)) & "','" & sqlText(prodArray(1, i)) & "','" & sqlText(prodArray(2, i)) & "','" & sqlText(prodArray(3, i)) & "','" & sqlText(prodArray(4, i)) & "'," & inputInvoice & ",'" & sqlText(choiceNum) & "','" & sqlText(prodArray(6, i)) & "','release')"
+                        "VALUE(Now(),'" & sqlText(orderCode) & "','" & sqlText(apiData(apiDataList.regData)) & "','" & sqlText(apiData(apiDataList.accountCode)) & "','" & sqlText(apiData(apiDataList.accountName)) & "','" & sqlText(apiData(apiDataList.ordererCode)) & "','" & sqlText(apiData(apiDataList.ordererName)) & "','" & sqlText(apiData(apiDataList.ordererName)) & "','" & sqlText(apiData(apiDataList.phone)) & "','" & sqlText(apiData(apiDataList.zip)) & "','" & sqlText(apiData(apiDataList.address)) & "','" & nowDate & "','" & sqlText(prodArray(0, i)) & "','" & sqlText(prodArray(1, i)) & "','" & sqlText(prodArray(2, i)) & "','" & sqlText(prodArray(3, i)) & "','" & sqlText(prodArray(4, i)) & "'," & inputInvoice & ",'" & sqlText(choiceNum) & "','" & sqlText(prodArray(6, i)) & "','release')"
 
                         If DBCommand(DBCmd) = False Then
                             errorOut("등록오류")
@@ -76,7 +75,7 @@ Partial Public Class mainForm
                                     ' without quotes, in the same order as the DATE to Refer
                                     ' columns.
                                     DBCmd = "INSERT INTO " & applyOrderDB & "(DATETIME,Order_Code,DATE,Account_Code,Account_Name,Charge_Code,Warehouse,Orderer_Code,Orderer_Name,Country,Receiver_Name,Phone_Number,ZipCode,Address,Refer,Shipment_Date,Item_Code,Item_Name,Item_Count,Apply_Face,Apply_Eye,Invoice_Number,Packing_Code,Serial_Number,release_state) " &
-                                    "VALUE(Now(),'" & sqlText(orderCode) & "'," & defaultData(0) & "," & defaultData(1) & "," & defaultData(2) & "," & defaultData(3) & "," & defaultData(4) & "," & defaultData(5) & "," & defaultData(6) & "," & defaultData(7) & "," & defaultData(8) & "," & defaultData(9) & "," & defaultData(10) & "," & defaultData(11) & "," & defaultData(12) & ",'" & nowDate & "','" & sqlText(prodArray(0, i)) & "','" & sqlText(prodArray(1, i)) & "','" & sqlText(prodArray(2, i)) & "','" & sqlText(prodArray(3, i)) & "','" & sqlText(prodArray(4, i)) & "'," & inputInvoice & ",'" & sqlText(choiceNum) & "','" & sqlText(prodArray(6, i)) & "','release')"
+                                    "VALUE(Now(),'" & sqlText(orderCode) & "'," & defaultData(defaultList.regDate) & "," & defaultData(defaultList.accCode) & "," & defaultData(defaultList.accName) & "," & defaultData(defaultList.chrCode) & "," & defaultData(defaultList.warehouse) & "," & defaultData(defaultList.ordCode) & "," & defaultData(defaultList.ordName) & "," & defaultData(defaultList.country) & "," & defaultData(defaultList.recName) & "," & defaultData(defaultList.phone) & "," & defaultData(defaultList.zip) & "," & defaultData(defaultList.address) & "," & defaultData(defaultList.refer) & ",'" & nowDate & "','" & sqlText(prodArray(0, i)) & "','" & sqlText(prodArray(1, i)) & "','" & sqlText(prodArray(2, i)) & "','" & sqlText(prodArray(3, i)) & "','" & sqlText(prodArray(4, i)) & "'," & inputInvoice & ",'" & sqlText(choiceNum) & "','" & sqlText(prodArray(6, i)) & "','release')"
                                 Else
                                     DBCmd = "UPDATE " & applyOrderDB & " SET Shipment_Date = '" & nowDate & "', Item_Count = '" & sqlText(prodArray(2, i)) & "', Invoice_Number = " & inputInvoice & ", Packing_Code='" & sqlText(choiceNum) & "',Serial_Number='" & sqlText(prodArray(6, i)) & "',release_state='release' WHERE Order_Code = '" & sqlText(orderCode) & "' AND Item_Code = '" & sqlText(prodArray(0, i)) & "'"
                                 End If
@@ -146,7 +145,7 @@ Partial Public Class mainForm
     '세트 코드 입고 전 구매고객 데이터를 입력하는 기능(전표번호에 따른 구매고객 데이터 추출)
     Private Function setCodeInsert() As Boolean
 
-        For i As Integer = 0 To 12
+        For i As Integer = 0 To defaultList.refer
             defaultData(i) = String.Empty
         Next i
         ' GROUP BY Order_Code collapses the result to one row, so the customer fields come from
