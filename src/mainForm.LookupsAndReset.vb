@@ -30,9 +30,9 @@ Partial Public Class mainForm
                     ' Exactly two values means exactly one row of the two cart columns. More
                     ' values mean the product code is registered more than once.
                     If sqlDataQuery.Length = 2 Then
-                        setInfo(0) = playCode
-                        setInfo(1) = sqlDataQuery(0)
-                        setInfo(2) = sqlDataQuery(1)
+                        setInfo(setInfoList.topSerial) = playCode
+                        setInfo(setInfoList.midSerial) = sqlDataQuery(0)
+                        setInfo(setInfoList.botSerial) = sqlDataQuery(1)
                     Else
                         errorOut("등록오류")
                         errorGen("제품의 중복 번호가 존재합니다. 번호를 확인하여 주십시오.")
@@ -45,27 +45,27 @@ Partial Public Class mainForm
                 End If
             ElseIf CDbl(typeNum) = 1 Then
                 '제품이 페이스 일 경우
-                setInfo(0) = playCode
+                setInfo(setInfoList.topSerial) = playCode
                 ' The text "NULL" marks an unused slot. shotSearch treats the product as a set
                 ' only when slots 0 to 2 all differ from "NULL".
-                setInfo(1) = "NULL"
-                setInfo(2) = "NULL"
+                setInfo(setInfoList.midSerial) = "NULL"
+                setInfo(setInfoList.botSerial) = "NULL"
             ElseIf CDbl(typeNum) = 2 Then
                 '제품이 아이 일 경우
-                setInfo(0) = "NULL"
-                setInfo(1) = playCode
-                setInfo(2) = "NULL"
+                setInfo(setInfoList.topSerial) = "NULL"
+                setInfo(setInfoList.midSerial) = playCode
+                setInfo(setInfoList.botSerial) = "NULL"
             Else
                 ' Type numbers above 2 put the code in slot 2, the same slot as the eye part.
-                setInfo(0) = "NULL"
-                setInfo(1) = "NULL"
-                setInfo(2) = playCode
+                setInfo(setInfoList.topSerial) = "NULL"
+                setInfo(setInfoList.midSerial) = "NULL"
+                setInfo(setInfoList.botSerial) = playCode
             End If
         Else
             '제품이 바디 일 경우
-            setInfo(0) = playCode
-            setInfo(1) = "NULL"
-            setInfo(2) = "NULL"
+            setInfo(setInfoList.topSerial) = playCode
+            setInfo(setInfoList.midSerial) = "NULL"
+            setInfo(setInfoList.botSerial) = "NULL"
         End If
         Return True
     End Function
@@ -75,7 +75,7 @@ Partial Public Class mainForm
         ' type selects setInfo slot 0 to 2, and the result goes to slot type + 3.
         Dim returnData As String
         '제품 샷 수 검색
-        If setInfo(0) <> "NULL" And setInfo(1) <> "NULL" And setInfo(2) <> "NULL" Then
+        If setInfo(setInfoList.topSerial) <> "NULL" And setInfo(setInfoList.midSerial) <> "NULL" And setInfo(setInfoList.botSerial) <> "NULL" Then
             '세트일 때
             If type = 0 Then
                 '디바이스
@@ -118,11 +118,11 @@ Partial Public Class mainForm
 
         Select Case type
             Case 0
-                setInfo(3) = returnData
+                setInfo(setInfoList.topshot) = returnData
             Case 1
-                setInfo(4) = returnData
+                setInfo(setInfoList.midshot) = returnData
             Case 2
-                setInfo(5) = returnData
+                setInfo(setInfoList.botshot) = returnData
             ' Types beyond 2 only reach this branch after the query has already run.
             Case Else
                 errorOut("등록오류")
@@ -156,10 +156,10 @@ Partial Public Class mainForm
                 dataLeng = sqlDataQuery.Length
                 ' Four columns per row, stored as ScanArray(column, row). For example, 8 values
                 ' give 2 rows, indices 0 to 1.
-                ReDim ScanArray(0 To 3, 0 To (dataLeng / 4) - 1)
+                ReDim ScanArray(0 To scanList.eyeshot, 0 To (dataLeng / scanList.maxscan) - 1)
 
-                For i = 0 To (dataLeng / 4) - 1
-                    For j = 0 To 3
+                For i = 0 To (dataLeng / scanList.maxscan) - 1
+                    For j = 0 To scanList.eyeshot
                         ScanArray(j, i) = sqlDataQuery(cnt)
                         cnt += 1
                     Next
@@ -764,11 +764,11 @@ Partial Public Class mainForm
         playCode = Nothing
         invoiceCode = Nothing
 
-        For i As Integer = 0 To 8
+        For i As Integer = 0 To apiDataList.address
             apiData(i) = Nothing
         Next
 
-        For i As Integer = 0 To 8
+        For i As Integer = 0 To setInfoList.agency
             setInfo(i) = Nothing
         Next
 

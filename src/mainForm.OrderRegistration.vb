@@ -515,12 +515,12 @@ Partial Public Class mainForm
 #Region "디버그 함수"
     '데이터 확인 기능
     Private Function searchData() As Boolean
-        For i As Integer = 0 To 11
+        For i As Integer = 0 To setInfoList.prodCode
             setInfo(i) = Nothing
         Next i
 
         If serialSearch() = True Then
-            For i As Integer = 0 To 2
+            For i As Integer = 0 To setInfoList.botSerial
                 ' shotSearch returns True when the lookup succeeds, while typeSearch returns True
                 ' on an error. For a missing serial, its shot slot is marked "NULL".
                 If setInfo(i) <> "NULL" Then
@@ -545,33 +545,33 @@ Partial Public Class mainForm
     Private Sub setInfoOut()
         ' The same slots mean different parts depending on the layout. With all three serials
         ' present they are device, face and eye; otherwise they are face, eye and body.
-        If setInfo(0) <> "NULL" And setInfo(1) <> "NULL" And setInfo(2) <> "NULL" Then
-            txbMdevSN.Text = setInfo(0)
-            txbMfaceSN.Text = setInfo(1)
-            txbMeyeSN.Text = setInfo(2)
-            txbMdevShot.Text = setInfo(3)
-            txbMfaceShot.Text = setInfo(4)
-            txbMeyeShot.Text = setInfo(5)
-            txbMmodel.Text = setInfo(6)
-            txbMnt.Text = setInfo(7)
-            txbMagent.Text = setInfo(8)
+        If setInfo(setInfoList.topSerial) <> "NULL" And setInfo(setInfoList.midSerial) <> "NULL" And setInfo(setInfoList.botSerial) <> "NULL" Then
+            txbMdevSN.Text = setInfo(setInfoList.topSerial)
+            txbMfaceSN.Text = setInfo(setInfoList.midSerial)
+            txbMeyeSN.Text = setInfo(setInfoList.botSerial)
+            txbMdevShot.Text = setInfo(setInfoList.topshot)
+            txbMfaceShot.Text = setInfo(setInfoList.midshot)
+            txbMeyeShot.Text = setInfo(setInfoList.botshot)
+            txbMmodel.Text = setInfo(setInfoList.model)
+            txbMnt.Text = setInfo(setInfoList.abroad)
+            txbMagent.Text = setInfo(setInfoList.agency)
         Else
-            txbCfaceSN.Text = setInfo(0)
-            txbCeyeSN.Text = setInfo(1)
-            txbCbodySN.Text = setInfo(2)
-            txbCfaceShot.Text = setInfo(3)
-            txbCeyeShot.Text = setInfo(4)
-            txbCbodyShot.Text = setInfo(5)
-            txbCmodel.Text = setInfo(6)
-            txbCnt.Text = setInfo(7)
-            txbCagent.Text = setInfo(8)
+            txbCfaceSN.Text = setInfo(setInfoList.topSerial)
+            txbCeyeSN.Text = setInfo(setInfoList.midSerial)
+            txbCbodySN.Text = setInfo(setInfoList.botSerial)
+            txbCfaceShot.Text = setInfo(setInfoList.topshot)
+            txbCeyeShot.Text = setInfo(setInfoList.midshot)
+            txbCbodyShot.Text = setInfo(setInfoList.botshot)
+            txbCmodel.Text = setInfo(setInfoList.model)
+            txbCnt.Text = setInfo(setInfoList.abroad)
+            txbCagent.Text = setInfo(setInfoList.agency)
         End If
     End Sub
     '데이터 비교 기능
     Private Function typeSearch(ByVal type As Short) As Boolean
         ' With all three serials present, slot 0 is looked up in applyDivDB and the others in
         ' applyCartDB. Otherwise TDUseCompare chooses the table.
-        If setInfo(0) <> "NULL" And setInfo(1) <> "NULL" And setInfo(2) <> "NULL" Then
+        If setInfo(setInfoList.topSerial) <> "NULL" And setInfo(setInfoList.midSerial) <> "NULL" And setInfo(setInfoList.botSerial) <> "NULL" Then
             If type = 0 Then
                 DBCmd = "SELECT Model,Abroad,Agency FROM " & applyDivDB & " WHERE Product_SN = '" & sqlText(setInfo(type)) & "'"
             Else
@@ -593,13 +593,13 @@ Partial Public Class mainForm
             ' duplicate. The first match fills slots 6 to 8, and each later serial must match all
             ' three.
             If sqlDataQuery.Length = 3 Then
-                If setInfo(6) = Nothing And setInfo(7) = Nothing And setInfo(8) = Nothing Then
-                    setInfo(6) = sqlDataQuery(0)
-                    setInfo(7) = sqlDataQuery(1)
-                    setInfo(8) = sqlDataQuery(2)
+                If setInfo(setInfoList.model) = Nothing And setInfo(setInfoList.abroad) = Nothing And setInfo(setInfoList.agency) = Nothing Then
+                    setInfo(setInfoList.model) = sqlDataQuery(0)
+                    setInfo(setInfoList.abroad) = sqlDataQuery(1)
+                    setInfo(setInfoList.agency) = sqlDataQuery(2)
                     Return False
                 Else
-                    If setInfo(6) = sqlDataQuery(0) And setInfo(7) = sqlDataQuery(1) And setInfo(8) = sqlDataQuery(2) Then
+                    If setInfo(setInfoList.model) = sqlDataQuery(0) And setInfo(setInfoList.abroad) = sqlDataQuery(1) And setInfo(setInfoList.agency) = sqlDataQuery(2) Then
                         Return False
                     Else
                         errorOut("등록오류")

@@ -74,7 +74,7 @@ Partial Public Class mainForm
                 For i As Integer = 0 To prodArray.GetLength(1) - 1
                     If Array.IndexOf(Split(comList, "/"), prodArray(0, i)) >= 0 And Val(prodArray(5, i)) < Val(prodArray(2, i)) Then
                         prodArray(7, i) = 1
-                        prodArray(9, i) = setInfo(11)
+                        prodArray(9, i) = setInfo(setInfoList.prodCode)
                         rowCountUp(i)
                         successGen("확인 완료")
                         Return True
@@ -133,7 +133,7 @@ Partial Public Class mainForm
     '스캔한 시리얼을 행에 추가 (row 6, 제품 코드, 인쇄 목록)
     Private Sub serialAdd(ByVal row As Integer)
         prodArray(6, row) = If(prodArray(6, row) = Nothing, playCode, prodArray(6, row) & "/" & playCode)
-        prodArray(9, row) = setInfo(11)
+        prodArray(9, row) = setInfo(setInfoList.prodCode)
         rowCountUp(row)
         If ckbPrinter.Checked Then
             If printSerial Is Nothing OrElse printSerial(0) <> Nothing Then

@@ -370,13 +370,14 @@ Partial Public Class mainForm
     End Function
 
     ''' <summary>
-    ''' The return is inverted: False means setInfo(11) now holds the product code for the barcode.
+    ''' The return is inverted: False means setInfo's prodCode slot now holds the product code for
+    ''' the barcode.
     ''' </summary>
     Private Function comCodeCompare() As Boolean
         Dim comCode As String = Nothing
 
         ' Cleared first, so a failed lookup leaves no product code from an earlier scan.
-        setInfo(11) = Nothing
+        setInfo(setInfoList.prodCode) = Nothing
 
         DBCmd = "SELECT ProdCode FROM " &
                 applyClistDB & " WHERE Barcode = '" & Replace(playCode, "'", "''") & "'"
@@ -397,7 +398,7 @@ Partial Public Class mainForm
             Next
 
             If comCode <> Nothing Then
-                setInfo(11) = comCode
+                setInfo(setInfoList.prodCode) = comCode
 
                 Return False
             Else
@@ -436,20 +437,20 @@ Partial Public Class mainForm
             If shotCheck = False Then
                 ' All three parts present means face comes from index 4 and eye from index 5. With
                 ' only one part present, a single count is read from index 3, 4 or 5.
-                If setInfo(0) <> "NULL" And'메인 제품은
-                    setInfo(1) <> "NULL" And'해당 포장 제품은
-                    setInfo(2) <> "NULL" Then'해당 세트는
-                    setFace = setInfo(4)
-                    setEye = setInfo(5)
+                If setInfo(setInfoList.topSerial) <> "NULL" And'메인 제품은
+                    setInfo(setInfoList.midSerial) <> "NULL" And'해당 포장 제품은
+                    setInfo(setInfoList.botSerial) <> "NULL" Then'해당 세트는
+                    setFace = setInfo(setInfoList.midshot)
+                    setEye = setInfo(setInfoList.botshot)
                 Else
-                    If setInfo(0) <> "NULL" Then'메인 제품은
-                        setFace = setInfo(3)
+                    If setInfo(setInfoList.topSerial) <> "NULL" Then'메인 제품은
+                        setFace = setInfo(setInfoList.topshot)
                         setEye = "0"
-                    ElseIf setInfo(1) <> "NULL" Then'해당 포장 제품은
+                    ElseIf setInfo(setInfoList.midSerial) <> "NULL" Then'해당 포장 제품은
                         setFace = "0"
-                        setEye = setInfo(4)
-                    ElseIf setInfo(2) <> "NULL" Then'해당 세트는
-                        setFace = setInfo(5)
+                        setEye = setInfo(setInfoList.midshot)
+                    ElseIf setInfo(setInfoList.botSerial) <> "NULL" Then'해당 세트는
+                        setFace = setInfo(setInfoList.botshot)
                         setEye = "0"
                     Else
                         setFace = "0"
@@ -532,8 +533,8 @@ Partial Public Class mainForm
 
             ' Here the shot fields are indexed first and the rows run along the second dimension.
             For y = 0 To ScanArray.GetLength(1) - 1
-                If ScanArray(2, y) = runSetFace And
-                ScanArray(3, y) = runSetEye Then
+                If ScanArray(scanList.faceshot, y) = runSetFace And
+                ScanArray(scanList.eyeshot, y) = runSetEye Then
 
                     ' runShotFunc returns the next scanCode index. A return of -1 stops the check
                     ' with an error.
@@ -580,20 +581,20 @@ Partial Public Class mainForm
         ReDim scanCode(0)
 
         ' The setInfo index choice here is the same as in shotComparison's first pass.
-        If setInfo(0) <> "NULL" And'메인 제품은
-            setInfo(1) <> "NULL" And'해당 포장 제품은
-            setInfo(2) <> "NULL" Then'해당 세트는
-            setFace = setInfo(4)
-            setEye = setInfo(5)
+        If setInfo(setInfoList.topSerial) <> "NULL" And'메인 제품은
+            setInfo(setInfoList.midSerial) <> "NULL" And'해당 포장 제품은
+            setInfo(setInfoList.botSerial) <> "NULL" Then'해당 세트는
+            setFace = setInfo(setInfoList.midshot)
+            setEye = setInfo(setInfoList.botshot)
         Else
-            If setInfo(0) <> "NULL" Then'메인 제품은
-                setFace = setInfo(3)
+            If setInfo(setInfoList.topSerial) <> "NULL" Then'메인 제품은
+                setFace = setInfo(setInfoList.topshot)
                 setEye = "0"
-            ElseIf setInfo(1) <> "NULL" Then'해당 포장 제품은
+            ElseIf setInfo(setInfoList.midSerial) <> "NULL" Then'해당 포장 제품은
                 setFace = "0"
-                setEye = setInfo(4)
-            ElseIf setInfo(2) <> "NULL" Then'해당 세트는
-                setFace = setInfo(5)
+                setEye = setInfo(setInfoList.midshot)
+            ElseIf setInfo(setInfoList.botSerial) <> "NULL" Then'해당 세트는
+                setFace = setInfo(setInfoList.botshot)
                 setEye = "0"
             Else
                 setFace = "0"
@@ -604,8 +605,8 @@ Partial Public Class mainForm
         For k = 0 To ScanArray.GetLength(1) - 1
             ' setFace and setEye are strings, so this compares text, and "06000" does not equal
             ' "6000".
-            If ScanArray(2, k) = setFace And
-                ScanArray(3, k) = setEye Then
+            If ScanArray(scanList.faceshot, k) = setFace And
+                ScanArray(scanList.eyeshot, k) = setEye Then
 
                 i = runShotFunc(k, i)
 

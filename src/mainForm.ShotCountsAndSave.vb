@@ -117,7 +117,7 @@ Partial Public Class mainForm
         End Select
         ' Both counts must match as exact strings, so "06000" would not equal "6000". Only a full
         ' match hands the row to runShotFunc.
-        If ScanArray(2, num) = Nonshot And ScanArray(3, num) = Runshot Then
+        If ScanArray(scanList.faceshot, num) = Nonshot And ScanArray(scanList.eyeshot, num) = Runshot Then
             runcount = runShotFunc(num, runcount)
         End If
         Return runcount
@@ -129,12 +129,12 @@ Partial Public Class mainForm
     ''' </summary>
     Private Function runShotFunc(ByVal num As Int16, ByVal runcount As Integer) As Integer
         If runcount = 0 Then
-            ' The first match restarts scanCode and stores its product code in setInfo(11) as the
-            ' reference for later rows.
+            ' The first match restarts scanCode and stores its product code in setInfo's prodCode slot
+            ' as the reference for later rows.
             ReDim scanCode(runcount)
-            setInfo(11) = ScanArray(1, num)   '제품코드
+            setInfo(setInfoList.prodCode) = ScanArray(scanList.prodcode, num)   '제품코드
         Else
-            If setInfo(11) <> ScanArray(1, num) Then    '제품코드 불일치시 종료
+            If setInfo(setInfoList.prodCode) <> ScanArray(scanList.prodcode, num) Then    '제품코드 불일치시 종료
                 errorOut("정보오류")
                 errorGen("등록되어 있는 ProdCode가 서로 맞지 않습니다.")
                 Return -1
@@ -143,7 +143,7 @@ Partial Public Class mainForm
             ' three entries and returns 3.
             ReDim Preserve scanCode(runcount)
         End If
-        scanCode(runcount) = ScanArray(0, num)
+        scanCode(runcount) = ScanArray(scanList.itemcode, num)
         Return runcount + 1
     End Function
 
