@@ -20,17 +20,17 @@ Partial Public Class mainForm
 
             ' Comparing a String to Nothing treats Nothing as "", so this skips null and empty
             ' values. The Replace also skips values made only of spaces.
-            If prodInSerial(1) <> Nothing Then
-                If prodInSerial(1).ToString.Replace(" ", "") <> "" Then
-                    mainProd = prodInSerial(1)
+            If prodInSerial(prodDB.proset) <> Nothing Then
+                If prodInSerial(prodDB.proset).ToString.Replace(" ", "") <> "" Then
+                    mainProd = prodInSerial(prodDB.proset)
                 End If
             End If
-            If prodInSerial(2) <> Nothing Then
-                If prodInSerial(2).ToString.Replace(" ", "") <> "" Then
+            If prodInSerial(prodDB.luxset) <> Nothing Then
+                If prodInSerial(prodDB.luxset).ToString.Replace(" ", "") <> "" Then
                     If mainProd = Nothing Then
-                        mainProd = prodInSerial(2)
+                        mainProd = prodInSerial(prodDB.luxset)
                     Else
-                        mainProd += "," & prodInSerial(2)
+                        mainProd += "," & prodInSerial(prodDB.luxset)
                     End If
                 End If
             End If
@@ -76,9 +76,9 @@ Partial Public Class mainForm
             ' Nothing through and concatenation turns it into "". updateDBSerial writes SQL null
             ' instead.
             DBCmd = "UPDATE " & applySalesDB & " SET `Data` = NOW(), Main_Product_SN = '" & sqlText(mainProd) & "',Main_FACE_SN = '" & sqlText(mainFace) & "',Main_EYE_SN = '" & sqlText(mainEye) & "',Pro_Face_Serial = '" &
-                sqlText(prodInSerial(3)) & "',Pro_Eye_Serial = '" & sqlText(prodInSerial(5)) & "',Pro_Body_Serial = '" & sqlText(prodInSerial(7)) & "',Lux_Face_Serial = '" & sqlText(prodInSerial(4)) & "',Lux_Eye_Serial = '" & sqlText(prodInSerial(6)) & "',Lux_Body_Serial = '" & sqlText(prodInSerial(8)) & 'pro,lux
-                "',MAXIMUM_SN = '" & sqlText(prodInSerial(9)) & "',Alpha_Set_Serial = '" & sqlText(prodInSerial(10)) & "',Alpha_Face_Serial = '" & sqlText(prodInSerial(11)) & "',Alpha_Eye_Serial = '" & sqlText(prodInSerial(12)) & "',Alpha_Body_Serial = '" & sqlText(prodInSerial(13)) & 'set 1 face 2 eye 3 body 4
-                "',Alto_Serial = '" & sqlText(prodInSerial(14)) & "',Effect_Serial = '" & sqlText(prodInSerial(15)) & "',EffectV3_Serial = '" & sqlText(prodInSerial(16)) & "' WHERE PackingCode = '" & sqlText(packingCode) & "'"
+                sqlText(prodInSerial(prodDB.proface)) & "',Pro_Eye_Serial = '" & sqlText(prodInSerial(prodDB.proeye)) & "',Pro_Body_Serial = '" & sqlText(prodInSerial(prodDB.probody)) & "',Lux_Face_Serial = '" & sqlText(prodInSerial(prodDB.luxface)) & "',Lux_Eye_Serial = '" & sqlText(prodInSerial(prodDB.luxeye)) & "',Lux_Body_Serial = '" & sqlText(prodInSerial(prodDB.luxbody)) & 'pro,lux
+                "',MAXIMUM_SN = '" & sqlText(prodInSerial(prodDB.maximum)) & "',Alpha_Set_Serial = '" & sqlText(prodInSerial(prodDB.alphaSet)) & "',Alpha_Face_Serial = '" & sqlText(prodInSerial(prodDB.alphaFace)) & "',Alpha_Eye_Serial = '" & sqlText(prodInSerial(prodDB.alphaEye)) & "',Alpha_Body_Serial = '" & sqlText(prodInSerial(prodDB.alphaBody)) & 'set 1 face 2 eye 3 body 4
+                "',Alto_Serial = '" & sqlText(prodInSerial(prodDB.alto)) & "',Effect_Serial = '" & sqlText(prodInSerial(prodDB.effect)) & "',EffectV3_Serial = '" & sqlText(prodInSerial(prodDB.effectv3)) & "' WHERE PackingCode = '" & sqlText(packingCode) & "'"
 
             ' Returns False on success and True on failure, as the other functions in this region
             ' do. Each failure is reported through errorOut and errorGen before returning.
@@ -100,7 +100,7 @@ Partial Public Class mainForm
     Private Function packingDBSave(ByVal packingCode As String) As Boolean
         ' Uses the same argument as the manual branch in saveDBInsert, whatever mode button is
         ' checked.
-        countCommandFunc(0)
+        countCommandFunc(countSaveList.normal)
 
         ' Nothing for the Boolean saveType means False, so the SET values come from this order's
         ' prodInCount/comInCount rather than the day totals.
@@ -219,7 +219,7 @@ Partial Public Class mainForm
         Else
             ' dbCountReg starts at index 1, so the packing count at index 0 is added here from the
             ' day total.
-            DBCmd = DBCmd & "," & countCommand(0) & " = '" & prodDBCount(0) & "' WHERE DATETIME = '" & currentTime & "'"
+            DBCmd = DBCmd & "," & countCommand(prodDB.packingCount) & " = '" & prodDBCount(prodDB.packingCount) & "' WHERE DATETIME = '" & currentTime & "'"
 
             If DBCommand(DBCmd) Then
                 Return False
@@ -355,14 +355,14 @@ Partial Public Class mainForm
                     DBCmd = "SELECT PackingCount,ProSetCnt,LuxSetCnt,ProFaceCnt,LuxFaceCnt,ProEyeCnt,LuxEyeCnt,ProBodyCnt,LuxBodyCnt,MAXIMUMCnt,AlphaSetCnt,AlphaFaceCnt,AlphaEyeCnt,AlphaBodyCnt,AltoCnt,EffectCnt,EffectV3Cnt,Mask5Cnt,Mask10Cnt,HairBandCnt,GelCnt,MiniGel,AmpleCnt,CreamCnt,UmbrellaCnt,FenCnt,ChargerCnt,CableCnt,TonerCnt,CasePROBlack,CasePROBeige,CasePRORed,CasePROPink,CaseMAXBlack,CaseMAXApr,CaseMAXMint,CaseMAXBeige,SoothingGelCnt,Carton0Cnt,Carton1Cnt,Carton2Cnt,Carton3Cnt,Carton4Cnt,Carton5Cnt,Carton6Cnt,BagCnt,CosBagCnt,DustBagCnt,CaseMAXPurple,CasePROSnakeBlack,KollagenCnt,KollagenSetCnt,Kollagen_PCnt,KollagenSet_PCnt,CleansingWaterCnt,TonerPadCnt,CaseMaxSafBK,Hologram_1Cnt,Hologram_3Cnt,Hologram_5Cnt,CaseMaxSafPp,CaseMaxYellow,Kollagen_Pe1Cnt,Kollagen_Pe3Cnt,Kollagen_Pe5Cnt,ATCircleCaseCnt,APSquareCaseCnt,CaseMAXPeach,MasSoothingCnt,CaseMAXSMint,MeshPouchCnt,FirmingAmpCnt,HyaluronicAmpCnt,nightshotcnt,morningshotcnt,casemaxwoodicnt,Elicolltonercnt,Elicollampcnt,Elicollcreamcnt,Elihyaltonercnt,Elihyalampcnt,Elihyalcreamcnt,Dayshotcnt,Beautyshopbagcnt,Gummycnt,Stickjellycnt,Newyearbagcnt,Emsbeltcnt,Beltbagcnt,Dayshot2cnt,Elixircnt,Elixirpremiumcnt,Emsbeltcontrollsetcnt, FabricBagcnt, Goldshopbagcnt, MorNigshotsetcnt, CTBoxcnt, ElesqLiftingTonercnt, ElesqLiftingCeamcnt, ElesqLiftingECreamcnt, ElesqLiftingAmpcnt, ElesqAquaTonercnt, ElesqAquaCeamcnt, ElesqAquaECreamcnt, ElesqAquaAmpcnt, Box_8_BeautyRoutinecnt   FROM " & applyCountDB & " WHERE DATETIME = '" & todayDate & "'"
                     ' The mode number must match the column list selected above, because
                     ' saveDBUpdate writes the totals back through countCommand by position.
-                    Call countCommandFunc(0)
+                    Call countCommandFunc(countSaveList.normal)
                 Else
                     If rdbAuto1.Checked Then
                         DBCmd = "SELECT AutoPackCnt,APProSetCnt,APLuxSetCnt,APProFaceCnt,APLuxFaceCnt,APProEyeCnt,APLuxEyeCnt,APProBodyCnt,APLuxBodyCnt,APMAXIMUMCnt,APAlphaSetCnt,APAlphaFaceCnt,APAlphaEyeCnt,APAlphaBodyCnt,APAltoCnt,APEffectcnt,APEffectV3Cnt,APMask5Cnt,APMask10Cnt,APHairBandCnt,APGelCnt,APMiniGel,APAmpleCnt,APCreamCnt,APUmbrellaCnt,APFenCnt,APChargerCnt,APCableCnt,APTonerCnt,APCasePROBlack,APCasePROBeige,APCasePRORed,APCasePROPink,APCaseMAXBlack,APCaseMAXApr,APCaseMAXMint,APCaseMAXBeige,APSoothingGelCnt,APCarton0Cnt,APCarton1Cnt,APCarton2Cnt,APCarton3Cnt,APCarton4Cnt,APCarton5Cnt,APCarton6Cnt,APBagCnt,APCosBagCnt,APDustBagCnt,APCaseMAXPurple,APCasePROSnakeBlack,APKollagenCnt,APKollagenSetCnt,APKollagen_PCnt,APKollagenSet_PCnt,APCleansingWaterCnt,APTonerPadCnt,APCaseMaxSafBK,APHologram_1Cnt,APHologram_3Cnt,APHologram_5Cnt,APCaseMaxSafPp,APCaseMaxYellow,APKollagen_Pe1Cnt,APKollagen_Pe3Cnt,APKollagen_Pe5Cnt,APATCircleCaseCnt,APAPSquareCaseCnt,APCaseMAXPeach,APMasSoothingCnt,APCaseMAXSMint,APMeshPouchCnt,APFirmingAmpCnt,APHyaluronicAmpCnt,APnightshotcnt,APmorningshotcnt,APcasemaxwoodicnt,APElicolltonercnt,APElicollampcnt,APElicollcreamcnt,APElihyaltonercnt,APElihyalampcnt,APElihyalcreamcnt,APDayshotcnt,APBeautyshopbagcnt,APGummycnt,APStickjellycnt,APNewyearbagcnt,APEmsbeltcnt,APBeltbagcnt,APDayshot2cnt,APElixircnt,APElixirpremiumcnt, APEmsbeltcontrollsetcnt, APFabricBagcnt, APGoldshopbagcnt, APMorNigshotsetcnt, APCTBoxcnt, APElesqLiftingTonercnt, APElesqLiftingCeamcnt, APElesqLiftingECreamcnt, APElesqLiftingAmpcnt, APElesqAquaTonercnt, APElesqAquaCeamcnt, APElesqAquaECreamcnt, APElesqAquaAmpcnt, APBox_8_BeautyRoutinecnt  FROM " & applyCountDB & " WHERE DATETIME = '" & todayDate & "'"
-                        Call countCommandFunc(1)
+                        Call countCommandFunc(countSaveList.autopack)
                     Else
                         DBCmd = "SELECT AutoWeightCnt,AWProSetCnt,AWLuxSetCnt,AWProFaceCnt,AWLuxFaceCnt,AWProEyeCnt,AWLuxEyeCnt,AWProBodyCnt,AWLuxBodyCnt,AWMAXIMUMCnt,AWAlphaSetCnt,AWAlphaFaceCnt,AWAlphaEyeCnt,AWAlphaBodyCnt,AWAltoCnt,AWEffectcnt,AWEffectV3Cnt,AWMask5Cnt,AWMask10Cnt,AWHairBandCnt,AWGelCnt,AWMiniGel,AWAmpleCnt,AWCreamCnt,AWUmbrellaCnt,AWFenCnt,AWChargerCnt,AWCableCnt,AWTonerCnt,AWCasePROBlack,AWCasePROBeige,AWCasePRORed,AWCasePROPink,AWCaseMAXBlack,AWCaseMAXApr,AWCaseMAXMint,AWCaseMAXBeige,AWSoothingGelCnt,AWCarton0Cnt,AWCarton1Cnt,AWCarton2Cnt,AWCarton3Cnt,AWCarton4Cnt,AWCarton5Cnt,AWCarton6Cnt,AWBagCnt,AWCosBagCnt,AWDustBagCnt,AWCaseMAXPurple,AWCasePROSnakeBlack,AWKollagenCnt,AWKollagenSetCnt,AWKollagen_PCnt,AWKollagenSet_PCnt,AWCleansingWaterCnt,AWTonerPadCnt,AWCaseMaxSafBK,AWHologram_1Cnt,AWHologram_3Cnt,AWHologram_5Cnt,AWCaseMaxSafPp,AWCaseMaxYellow,AWKollagen_Pe1Cnt,AWKollagen_Pe3Cnt,AWKollagen_Pe5Cnt,AWATCircleCaseCnt,AWAPSquareCaseCnt,AWCaseMAXPeach,AWMasSoothingCnt,AWCaseMAXSMint,AWMeshPouchCnt,AWFirmingAmpCnt,AWHyaluronicAmpCnt,AWnightshotcnt,AWmorningshotcnt,AWcasemaxwoodicnt,AWElicolltonercnt,AWElicollampcnt,AWElicollcreamcnt,AWElihyaltonercnt,AWElihyalampcnt,AWElihyalcreamcnt,AWDayshotcnt,AWBeautyshopbagcnt,AWGummycnt,AWStickjellycnt,AWNewyearbagcnt,AWEmsbeltcnt,AWBeltbagcnt,AWDayshot2cnt,AWElixircnt,AWElixirpremiumcnt, AWEmsbeltcontrollsetcnt, AWFabricBagcnt, AWGoldshopbagcnt, AWMorNigshotsetcnt, AWCTBoxcnt,AWElesqLiftingTonercnt, AWElesqLiftingCeamcnt, AWElesqLiftingECreamcnt, AWElesqLiftingAmpcnt, AWElesqAquaTonercnt, AWElesqAquaCeamcnt, AWElesqAquaECreamcnt, AWElesqAquaAmpcnt, AWBox_8_BeautyRoutinecnt  FROM " & applyCountDB & " WHERE DATETIME = '" & todayDate & "'"
-                        Call countCommandFunc(2)
+                        Call countCommandFunc(countSaveList.autoWeight)
                     End If
                 End If
 

@@ -314,7 +314,7 @@ Partial Public Class mainForm
         Next
 
         ' Slot 0 is the packing count. It goes up only after every item row has been stored.
-        prodInCount(0) += 1
+        prodInCount(prodDB.packingCount) += 1
 
         saveNowCount = False
     End Function

@@ -25,13 +25,13 @@ Partial Public Class mainForm
 
                     Select Case typeNum
                         Case 0 '본품
-                            SearchContent = prodPackCommand(1)
+                            SearchContent = prodPackCommand(prodDB.proset)
                         Case 1 '페이스플러스
-                            SearchContent = prodPackCommand(3)
+                            SearchContent = prodPackCommand(prodDB.proface)
                         Case 2 '아이플러스
-                            SearchContent = prodPackCommand(5)
+                            SearchContent = prodPackCommand(prodDB.proeye)
                         Case 3 '바디플러스
-                            SearchContent = prodPackCommand(7)
+                            SearchContent = prodPackCommand(prodDB.probody)
                         Case Else 'ERROR
                             errorOut("등록오류")
                             errorGen("존재하지 않는 타입 번호입니다.")
@@ -43,13 +43,13 @@ Partial Public Class mainForm
 
                     Select Case typeNum
                         Case 0 '본품숙련
-                            SearchContent = prodPackCommand(2)
+                            SearchContent = prodPackCommand(prodDB.luxset)
                         Case 1 '페이스플러스숙련
-                            SearchContent = prodPackCommand(4)
+                            SearchContent = prodPackCommand(prodDB.luxface)
                         Case 2 '아이플러스숙련
-                            SearchContent = prodPackCommand(6)
+                            SearchContent = prodPackCommand(prodDB.luxeye)
                         Case 3 '바디플러스숙련
-                            SearchContent = prodPackCommand(8)
+                            SearchContent = prodPackCommand(prodDB.luxbody)
                         Case Else 'ERROR
                             errorOut("등록오류")
                             errorGen("존재하지 않는 타입 번호입니다.")
@@ -62,9 +62,9 @@ Partial Public Class mainForm
 
                     Select Case typeNum
                         Case 0 '맥스
-                            SearchContent = prodPackCommand(9)
+                            SearchContent = prodPackCommand(prodDB.maximum)
                         Case 1 '맥스 소트
-                            SearchContent = prodPackCommand(9)
+                            SearchContent = prodPackCommand(prodDB.maximum)
                         Case Else 'ERROR
                             errorOut("등록오류")
                             errorGen("존재하지 않는 타입 번호입니다.")
@@ -75,13 +75,13 @@ Partial Public Class mainForm
 
                     Select Case typeNum
                         Case 0 '얼파 셋트
-                            SearchContent = prodPackCommand(10)
+                            SearchContent = prodPackCommand(prodDB.alphaSet)
                         Case 1 '얼파 페이스
-                            SearchContent = prodPackCommand(11)
+                            SearchContent = prodPackCommand(prodDB.alphaFace)
                         Case 2 '얼파 아이
-                            SearchContent = prodPackCommand(12)
+                            SearchContent = prodPackCommand(prodDB.alphaEye)
                         Case 3 '얼파 바디
-                            SearchContent = prodPackCommand(13)
+                            SearchContent = prodPackCommand(prodDB.alphaBody)
                         Case Else 'ERROR
                             errorOut("등록오류")
                             errorGen("존재하지 않는 타입 번호입니다.")
@@ -93,7 +93,7 @@ Partial Public Class mainForm
 
                     Select Case typeNum
                         Case 0 '알토
-                            SearchContent = prodPackCommand(14)
+                            SearchContent = prodPackCommand(prodDB.alto)
                         Case Else 'ERROR
                             errorOut("등록오류")
                             errorGen("존재하지 않는 타입 번호입니다.")
@@ -104,9 +104,9 @@ Partial Public Class mainForm
                     TDUseCompare = True
                     Select Case typeNum
                         Case 0 '이펙트
-                            SearchContent = prodPackCommand(15)
+                            SearchContent = prodPackCommand(prodDB.effect)
                         Case 3 '이펙트 v3
-                            SearchContent = prodPackCommand(16)
+                            SearchContent = prodPackCommand(prodDB.effectv3)
                         Case Else 'ERROR
                             errorOut("등록오류")
                             errorGen("존재하지 않는 타입 번호입니다.")

@@ -54,8 +54,8 @@ Module mySQLAddress
     Public prodInCount(16) As Integer   '제품별 포장 1Set당 수량
     Public prodComCount(16) As Integer  '제품별 포장 완료 수량
     ''' <summary>
-    ''' Only packingCountset writes this array, and only for products 1 to 16. Slot 0 is never
-    ''' written and stays Nothing.
+    ''' packingCountset sets the serials of products 1 to 16, updateDBSerial turns them into SQL
+    ''' values in place and clearNowCount empties every slot. Slot 0 stays Nothing.
     ''' </summary>
     Public prodInSerial(16) As String       '제품별 생산중인 시리얼
     ''' <summary>
