@@ -427,8 +427,8 @@ Partial Public Class mainForm
                     For i = 0 To prodArray.GetLength(1) - 1
                         'API로 수신된 제품 품목에 대한 값 저장(반복적으로 파일 수신되는 값 설정)
                         data = orderCode & "," & dateData & "," & timeData & "," & apiData(apiDataList.ordererName) & "," & apiData(apiDataList.phone) & "," &
-                                prodArray(0, i) & "," & prodArray(1, i) & "," & prodArray(2, i) & "," & prodArray(3, i) & "," & prodArray(4, i) & "," &
-                                invoiceCode & "," & packingCode & "," & prodArray(6, i)
+                                prodArray(itemCode.code, i) & "," & prodArray(itemCode.name, i) & "," & prodArray(itemCode.count, i) & "," & prodArray(itemCode.face, i) & "," & prodArray(itemCode.eye, i) & "," &
+                                invoiceCode & "," & packingCode & "," & prodArray(itemCode.serialNum, i)
                         '전표번호,주문자,주문연락처,상품코드(소,중,대 16번제품각각),상품명,수량,
 
                         '파일 내 데이터 생성

@@ -285,8 +285,8 @@ Partial Public Class mainForm
     Private Function beforeDataDel() As Boolean
         If prodArray.GetLength(1) > 0 Then
             For i = 0 To prodArray.GetLength(1) - 1
-                prodArray(5, i) = 0
-                prodArray(6, i) = String.Empty
+                prodArray(itemCode.chkCount, i) = 0
+                prodArray(itemCode.serialNum, i) = String.Empty
             Next i
             Return False
         Else
@@ -355,10 +355,10 @@ Partial Public Class mainForm
                         weightSum = 0
                         weightResult = 0
                         For i = 0 To prodArray.GetLength(1) - 1
-                            prodArray(5, i) = 0
+                            prodArray(itemCode.chkCount, i) = 0
                             txbColorReset(i, txbArrayList(i, 0))
                             txbColorReset(i, txbArrayList(i, 1))
-                            txbArrayList(i, 2).Text = prodArray(5, i)
+                            txbArrayList(i, 2).Text = prodArray(itemCode.chkCount, i)
                             txbColorReset(i, txbArrayList(i, 2))
                         Next i
                         If usePacking() Then Return False
@@ -391,11 +391,11 @@ Partial Public Class mainForm
                         If WorkSwitch = True Then
                             If ckbPrinter.Checked Then ReDim printSerial(0)
                             For i = 0 To prodArray.GetLength(1) - 1
-                                prodArray(5, i) = 0
-                                prodArray(6, i) = String.Empty
+                                prodArray(itemCode.chkCount, i) = 0
+                                prodArray(itemCode.serialNum, i) = String.Empty
                                 txbColorReset(i, txbArrayList(i, 0))
                                 txbColorReset(i, txbArrayList(i, 1))
-                                txbArrayList(i, 2).Text = prodArray(5, i)
+                                txbArrayList(i, 2).Text = prodArray(itemCode.chkCount, i)
                                 txbColorReset(i, txbArrayList(i, 2))
                             Next i
                         End If
@@ -408,8 +408,8 @@ Partial Public Class mainForm
                                 Return False
                             End If
                             For i = 0 To prodArray.GetLength(1) - 1
-                                If prodArray(7, i) = 1 Then
-                                    prodArray(5, i) = prodArray(2, i)
+                                If prodArray(itemCode.type, i) = 1 Then
+                                    prodArray(itemCode.chkCount, i) = prodArray(itemCode.count, i)
                                 End If
                             Next i
                             If MasProdCompareFunc() Then
@@ -624,13 +624,13 @@ Partial Public Class mainForm
                     For j = 0 To 3
                         Select Case j
                             Case 0
-                                prodArray(0, i) = pgDataQuery(AddOne)
+                                prodArray(itemCode.code, i) = pgDataQuery(AddOne)
                             Case 1
-                                prodArray(1, i) = pgDataQuery(AddOne)
+                                prodArray(itemCode.name, i) = pgDataQuery(AddOne)
                             Case 2
-                                prodArray(2, i) = pgDataQuery(AddOne)
+                                prodArray(itemCode.count, i) = pgDataQuery(AddOne)
                             Case 3
-                                prodArray(10, i) = pgDataQuery(AddOne)
+                                prodArray(itemCode.id, i) = pgDataQuery(AddOne)
                             Case Else
                                 MsgBox("잘못된 경로 개입입니다. useAPIDirect !", vbCritical)
                                 Return False
@@ -639,9 +639,9 @@ Partial Public Class mainForm
                         AddOne += 1
 
                     Next j
-                    prodArray(5, i) = 0
-                    prodArray(6, i) = Nothing
-                    nowFullCount += prodArray(2, i)
+                    prodArray(itemCode.chkCount, i) = 0
+                    prodArray(itemCode.serialNum, i) = Nothing
+                    nowFullCount += prodArray(itemCode.count, i)
 
                 Next i
                 Return True
@@ -689,26 +689,26 @@ Partial Public Class mainForm
     Private Function stateCodeShot() As Boolean
         Dim DBResult As String
         For i = 0 To prodArray.GetLength(1) - 1
-            If prodArray(3, i) = "0" Then
-                DBCmd = "SELECT FaceShot FROM " & applyPlistDB & " WHERE ItemCode = '" & prodArray(0, i) & "'"
+            If prodArray(itemCode.face, i) = "0" Then
+                DBCmd = "SELECT FaceShot FROM " & applyPlistDB & " WHERE ItemCode = '" & prodArray(itemCode.code, i) & "'"
                 DBResult = DBQueryScalar(DBCmd)
                 If DBResult = "False" Then
                     errorOut("등록오류")
                     errorGen("등록되지 않은 제품 번호입니다.")
                     Return False
                 Else
-                    prodArray(3, i) = DBResult
+                    prodArray(itemCode.face, i) = DBResult
                 End If
             End If
-            If prodArray(4, i) = "0" Then
-                DBCmd = "SELECT EyeShot FROM " & applyPlistDB & " WHERE ItemCode = '" & prodArray(0, i) & "'"
+            If prodArray(itemCode.eye, i) = "0" Then
+                DBCmd = "SELECT EyeShot FROM " & applyPlistDB & " WHERE ItemCode = '" & prodArray(itemCode.code, i) & "'"
                 DBResult = DBQueryScalar(DBCmd)
                 If DBResult = "False" Then
                     errorOut("등록오류")
                     errorGen("등록되지 않은 제품 번호입니다.")
                     Return False
                 Else
-                    prodArray(4, i) = DBResult
+                    prodArray(itemCode.eye, i) = DBResult
                 End If
             End If
         Next i
@@ -725,7 +725,7 @@ Partial Public Class mainForm
                     For j = 0 To 4
                         prodArray(j, i) = sqlDataQuery(AddOne)
                         If j = 2 Then
-                            nowFullCount += prodArray(2, i)
+                            nowFullCount += prodArray(itemCode.count, i)
                         End If
                         AddOne += 1
 

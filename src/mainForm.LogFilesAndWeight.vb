@@ -306,7 +306,7 @@ Partial Public Class mainForm
         For dataCnt = 0 To prodArray.GetLength(1) - 1 Step 1
             ' CShort throws on text that isn't numeric or is outside -32768..32767. This method
             ' has no Try, so the exception reaches the caller.
-            setResult = mySQLAddress.packingCountset(CShort(prodArray(7, dataCnt)), CShort(prodArray(9, dataCnt)), CShort(prodArray(2, dataCnt)), prodArray(6, dataCnt))
+            setResult = mySQLAddress.packingCountset(CShort(prodArray(itemCode.type, dataCnt)), CShort(prodArray(itemCode.prodCode, dataCnt)), CShort(prodArray(itemCode.count, dataCnt)), prodArray(itemCode.serialNum, dataCnt))
             If setResult = True Then
                 saveNowCount = True
                 Exit Function
@@ -412,7 +412,7 @@ Partial Public Class mainForm
             For prodCnt = 0 To prodArray.GetLength(1) - 1 Step 1
                 ' A type value of 0 reads the weight from the product list, and any other value
                 ' reads from the component list.
-                If CDbl(prodArray(7, prodCnt)) = 0 Then
+                If CDbl(prodArray(itemCode.type, prodCnt)) = 0 Then
                     weightTable = mySQLAddress.applyPlistDB
                 Else
                     weightTable = mySQLAddress.applyClistDB
@@ -420,7 +420,7 @@ Partial Public Class mainForm
 
                 ' Single quotes in the item code are doubled so the code stays inside the SQL
                 ' string literal.
-                DBCmd = "SELECT Weight FROM " & weightTable & " WHERE ItemCode = '" & Replace(prodArray(0, prodCnt), "'", "''") & "'"
+                DBCmd = "SELECT Weight FROM " & weightTable & " WHERE ItemCode = '" & Replace(prodArray(itemCode.code, prodCnt), "'", "''") & "'"
                 Dim weightData As String = mySQLModule.DBQueryScalar(DBCmd)
                 ' DBQueryScalar reports a failed query as the string "False", not by throwing.
                 If weightData = "False" Then
@@ -433,7 +433,7 @@ Partial Public Class mainForm
                 ' Unit weight times quantity, rounded by CShort to even on halves: 125.5 × 3 =
                 ' 376.5 becomes 376. Val turns text it can't parse into 0. A product above 32767
                 ' throws, and the Catch below reports the failure.
-                Dim prodWeight As Short = CShort(Val(weightData) * Val(prodArray(2, prodCnt)))
+                Dim prodWeight As Short = CShort(Val(weightData) * Val(prodArray(itemCode.count, prodCnt)))
                 weightSum += prodWeight
             Next
             weightSelect = False

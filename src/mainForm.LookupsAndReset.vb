@@ -56,7 +56,7 @@ Partial Public Class mainForm
                 setInfo(setInfoList.midSerial) = playCode
                 setInfo(setInfoList.botSerial) = "NULL"
             Else
-                ' Type numbers above 2 put the code in slot 2, the same slot as the eye part.
+                ' Type numbers above 2 put the code in slot 2, the body slot.
                 setInfo(setInfoList.topSerial) = "NULL"
                 setInfo(setInfoList.midSerial) = "NULL"
                 setInfo(setInfoList.botSerial) = playCode
@@ -243,14 +243,14 @@ Partial Public Class mainForm
     Private Sub mesShotSearch()
         ' Items with no product-list entry get 0 shots here, unlike the -1 that PKCodeSearch uses.
         For i As Integer = 0 To prodArray.GetLength(1) - 1
-            DBCmd = "SELECT FaceShot,EyeShot FROM " & mySQLAddress.applyPlistDB & " WHERE ItemCode = '" & sqlValue(prodArray(0, i)) & "'"
+            DBCmd = "SELECT FaceShot,EyeShot FROM " & mySQLAddress.applyPlistDB & " WHERE ItemCode = '" & sqlValue(prodArray(itemCode.code, i)) & "'"
 
             If mySQLModule.DBQueryReader(DBCmd) <> 0 Then
-                prodArray(3, i) = sqlDataQuery(0)
-                prodArray(4, i) = sqlDataQuery(1)
+                prodArray(itemCode.face, i) = sqlDataQuery(0)
+                prodArray(itemCode.eye, i) = sqlDataQuery(1)
             Else
-                prodArray(3, i) = 0
-                prodArray(4, i) = 0
+                prodArray(itemCode.face, i) = 0
+                prodArray(itemCode.eye, i) = 0
             End If
         Next
     End Sub
@@ -321,7 +321,7 @@ Partial Public Class mainForm
                             '주문서코드가 같으면 우선 배열 갯수 증가
                             ReDim Preserve prodArray(0 To 10, 0 To pListCount)
                             '주문상세 고유 ID + 상세품목정보API 정보 설정
-                            prodArray(10, pListCount) = Jobj_Array(apiArrayCount)(apiCommand(parsingCode.id)).ToString   '주문상세 고유 ID
+                            prodArray(itemCode.id, pListCount) = Jobj_Array(apiArrayCount)(apiCommand(parsingCode.id)).ToString   '주문상세 고유 ID
                             ' Header fields in apiData are overwritten by each matching row, so
                             ' the last matching row's values remain.
                             apiData(apiDataList.refer) = Jobj_Array(apiArrayCount)(apiCommand(parsingCode.refer)).ToString                      '요청사항
@@ -330,7 +330,7 @@ Partial Public Class mainForm
                             apiData(apiDataList.phone) = Jobj.SelectToken(apiCommand(parsingCode.phone)).ToString          '수령주체 휴대폰
                             apiData(apiDataList.zip) = Jobj.SelectToken(apiCommand(parsingCode.zip)).ToString          '배송주소 우편번호
                             apiData(apiDataList.address) = Jobj.SelectToken(apiCommand(parsingCode.address)).ToString          '배송주소
-                            prodArray(2, pListCount) = Jobj_Array(apiArrayCount)(apiCommand(parsingCode.itemcount)).ToString    '출고예정수량 설정
+                            prodArray(itemCode.count, pListCount) = Jobj_Array(apiArrayCount)(apiCommand(parsingCode.itemcount)).ToString    '출고예정수량 설정
                             apiData(apiDataList.regData) = Jobj_Array(apiArrayCount)(apiCommand(parsingCode.regDate)).ToString  '주문예정일시
                             tmp3Data = Jobj_Array(apiArrayCount)(apiCommand(parsingCode.account)).ToString   '거래처
 
@@ -346,8 +346,8 @@ Partial Public Class mainForm
                             tmp2Data = Jobj_Array(apiArrayCount)(apiCommand(parsingCode.item)).ToString '제품 리스트 데이터를 가져옴
                             If tmp2Data <> Nothing Then '제품리스트가 null이 아니면
                                 Jobj2 = JObject.Parse(tmp2Data)
-                                prodArray(0, pListCount) = Jobj2.SelectToken(apiCommand(parsingCode.code)).ToString  '제품 코드 설정
-                                prodArray(1, pListCount) = Jobj2.SelectToken(apiCommand(parsingCode.name)).ToString  '제품 명칭 설정
+                                prodArray(itemCode.code, pListCount) = Jobj2.SelectToken(apiCommand(parsingCode.code)).ToString  '제품 코드 설정
+                                prodArray(itemCode.name, pListCount) = Jobj2.SelectToken(apiCommand(parsingCode.name)).ToString  '제품 명칭 설정
                             Else
                                 errorOut("등록오류")
                                 errorGen("등록 데이터 중 제품이 등록되어 있지 않는 항목이 존재합니다.")
@@ -355,19 +355,19 @@ Partial Public Class mainForm
                             End If
 
                             '부가정보 설정
-                            prodArray(5, pListCount) = 0
-                            prodArray(6, pListCount) = Nothing
+                            prodArray(itemCode.chkCount, pListCount) = 0
+                            prodArray(itemCode.serialNum, pListCount) = Nothing
 
                             ' Expected counts add up across matching rows. The caller must reset
                             ' nowFullCount first, because this method never does.
-                            nowFullCount += prodArray(2, pListCount)
+                            nowFullCount += prodArray(itemCode.count, pListCount)
 
                             pListCount += 1 ' 증가
                             dataErr = False
 
                         Else
                             '주문서코드가 다르면
-                            If prodArray(0, 0) = "" Then
+                            If prodArray(itemCode.code, 0) = "" Then
                                 '리스트 배열 첫 번째 값이 공백이면 현재 스캔 주문서 코드가 존재 하지 않는 코드라 판단
                                 dataErr = True
                             End If
@@ -399,14 +399,14 @@ Partial Public Class mainForm
         For i As Integer = 0 To prodArray.GetLength(1) - 1
 
             If i = 0 Then
-                SetPKCode = prodArray(0, i)
+                SetPKCode = prodArray(itemCode.code, i)
             Else
-                If SetPKCode <> prodArray(0, i) Then
+                If SetPKCode <> prodArray(itemCode.code, i) Then
                     errorGen("서로 다른 세트 코드가 존재합니다. 확인하여 주십시오." & vbNewLine)
                     Return True
                 End If
             End If
-            SetIdCode(i) = prodArray(10, i)
+            SetIdCode(i) = prodArray(itemCode.id, i)
 
         Next
 
@@ -462,10 +462,10 @@ Partial Public Class mainForm
             For i As Integer = 0 To CType(sqlDataQuery.Length / 6 - 1, Integer)
                 For c As Integer = 0 To 5
 
-                    ' The sixth column (ProdCode) goes to row 9 so that rows 3 and 4 keep the shot
-                    ' values.
+                    ' The sixth column (ProdCode) goes to the prodCode row, since row 5 holds the
+                    ' checked count.
                     If c = 5 Then
-                        prodArray(9, i) = sqlDataQuery(pListCount)
+                        prodArray(itemCode.prodCode, i) = sqlDataQuery(pListCount)
                     Else
                         prodArray(c, i) = sqlDataQuery(pListCount)
                     End If
@@ -474,11 +474,11 @@ Partial Public Class mainForm
                 Next
 
                 ' Only items with both face and eye shots known add to the device target.
-                If CDbl(prodArray(3, i)) <> -1 And CDbl(prodArray(4, i)) <> -1 Then
-                    targetDeviceCount += prodArray(2, i)
+                If CDbl(prodArray(itemCode.face, i)) <> -1 And CDbl(prodArray(itemCode.eye, i)) <> -1 Then
+                    targetDeviceCount += prodArray(itemCode.count, i)
                 End If
 
-                nowFullCount += prodArray(2, i)
+                nowFullCount += prodArray(itemCode.count, i)
             Next
             Return False
         Else
@@ -610,7 +610,7 @@ Partial Public Class mainForm
                     If j = 7 Then
                         ' Items whose code contains setCodeSort default to packing (row 7 = 1).
                         ' Other items keep whatever prodArray row 7 holds.
-                        If InStr(prodArray(0, i), setCodeSort) > 0 Then
+                        If InStr(prodArray(itemCode.code, i), setCodeSort) > 0 Then
                             apiArray(j, i) = 1
                         End If
                     End If

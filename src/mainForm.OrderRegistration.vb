@@ -29,7 +29,7 @@ Partial Public Class mainForm
                     For i As Integer = 0 To prodArray.GetLength(1) - 1
                         ' ordererName fills both Orderer_Name and Receiver_Name, and refer is not used.
                         DBCmd = "INSERT INTO " & applyOrderDB & "(DATETIME,Order_Code,DATE,Account_Code,Account_Name,Orderer_Code,Orderer_Name,Receiver_Name,Phone_Number,ZipCode,Address,Shipment_Date,Item_Code,Item_Name,Item_Count,Apply_Face,Apply_Eye,Invoice_Number,Packing_Code,Serial_Number,release_state) " &
-                        "VALUE(Now(),'" & sqlText(orderCode) & "','" & sqlText(apiData(apiDataList.regData)) & "','" & sqlText(apiData(apiDataList.accountCode)) & "','" & sqlText(apiData(apiDataList.accountName)) & "','" & sqlText(apiData(apiDataList.ordererCode)) & "','" & sqlText(apiData(apiDataList.ordererName)) & "','" & sqlText(apiData(apiDataList.ordererName)) & "','" & sqlText(apiData(apiDataList.phone)) & "','" & sqlText(apiData(apiDataList.zip)) & "','" & sqlText(apiData(apiDataList.address)) & "','" & nowDate & "','" & sqlText(prodArray(0, i)) & "','" & sqlText(prodArray(1, i)) & "','" & sqlText(prodArray(2, i)) & "','" & sqlText(prodArray(3, i)) & "','" & sqlText(prodArray(4, i)) & "'," & inputInvoice & ",'" & sqlText(choiceNum) & "','" & sqlText(prodArray(6, i)) & "','release')"
+                        "VALUE(Now(),'" & sqlText(orderCode) & "','" & sqlText(apiData(apiDataList.regData)) & "','" & sqlText(apiData(apiDataList.accountCode)) & "','" & sqlText(apiData(apiDataList.accountName)) & "','" & sqlText(apiData(apiDataList.ordererCode)) & "','" & sqlText(apiData(apiDataList.ordererName)) & "','" & sqlText(apiData(apiDataList.ordererName)) & "','" & sqlText(apiData(apiDataList.phone)) & "','" & sqlText(apiData(apiDataList.zip)) & "','" & sqlText(apiData(apiDataList.address)) & "','" & nowDate & "','" & sqlText(prodArray(itemCode.code, i)) & "','" & sqlText(prodArray(itemCode.name, i)) & "','" & sqlText(prodArray(itemCode.count, i)) & "','" & sqlText(prodArray(itemCode.face, i)) & "','" & sqlText(prodArray(itemCode.eye, i)) & "'," & inputInvoice & ",'" & sqlText(choiceNum) & "','" & sqlText(prodArray(itemCode.serialNum, i)) & "','release')"
 
                         If DBCommand(DBCmd) = False Then
                             errorOut("등록오류")
@@ -42,8 +42,8 @@ Partial Public Class mainForm
                     If setCodeUse = True Then
                         For i As Integer = 0 To prodArray.GetLength(1) - 1
                             For a As Integer = 0 To apiArray.GetLength(1) - 1
-                                If prodArray(6, i) <> Nothing And prodArray(10, i) = apiArray(10, a) Then
-                                    If apiItemReg(prodArray(6, i), i, a) = "FAIL" Then Return False
+                                If prodArray(itemCode.serialNum, i) <> Nothing And prodArray(itemCode.id, i) = apiArray(10, a) Then
+                                    If apiItemReg(prodArray(itemCode.serialNum, i), i, a) = "FAIL" Then Return False
                                 End If
                             Next a
                         Next i
@@ -59,7 +59,7 @@ Partial Public Class mainForm
                     If setCodeUse = True Then
                         If setCodeInsert() = True Then
                             For i As Integer = 0 To prodArray.GetLength(1) - 1
-                                DBCmd = "SELECT COUNT(Order_Code) FROM " & applyOrderDB & " WHERE Order_Code = '" & sqlText(orderCode) & "' AND Item_Code = '" & sqlText(prodArray(0, i)) & "'"
+                                DBCmd = "SELECT COUNT(Order_Code) FROM " & applyOrderDB & " WHERE Order_Code = '" & sqlText(orderCode) & "' AND Item_Code = '" & sqlText(prodArray(itemCode.code, i)) & "'"
                                 Dim valCount As String = DBQueryScalar(DBCmd)
                                 If valCount = "False" Then
                                     errorOut("데이터오류")
@@ -75,9 +75,9 @@ Partial Public Class mainForm
                                     ' without quotes, in the same order as the DATE to Refer
                                     ' columns.
                                     DBCmd = "INSERT INTO " & applyOrderDB & "(DATETIME,Order_Code,DATE,Account_Code,Account_Name,Charge_Code,Warehouse,Orderer_Code,Orderer_Name,Country,Receiver_Name,Phone_Number,ZipCode,Address,Refer,Shipment_Date,Item_Code,Item_Name,Item_Count,Apply_Face,Apply_Eye,Invoice_Number,Packing_Code,Serial_Number,release_state) " &
-                                    "VALUE(Now(),'" & sqlText(orderCode) & "'," & defaultData(defaultList.regDate) & "," & defaultData(defaultList.accCode) & "," & defaultData(defaultList.accName) & "," & defaultData(defaultList.chrCode) & "," & defaultData(defaultList.warehouse) & "," & defaultData(defaultList.ordCode) & "," & defaultData(defaultList.ordName) & "," & defaultData(defaultList.country) & "," & defaultData(defaultList.recName) & "," & defaultData(defaultList.phone) & "," & defaultData(defaultList.zip) & "," & defaultData(defaultList.address) & "," & defaultData(defaultList.refer) & ",'" & nowDate & "','" & sqlText(prodArray(0, i)) & "','" & sqlText(prodArray(1, i)) & "','" & sqlText(prodArray(2, i)) & "','" & sqlText(prodArray(3, i)) & "','" & sqlText(prodArray(4, i)) & "'," & inputInvoice & ",'" & sqlText(choiceNum) & "','" & sqlText(prodArray(6, i)) & "','release')"
+                                    "VALUE(Now(),'" & sqlText(orderCode) & "'," & defaultData(defaultList.regDate) & "," & defaultData(defaultList.accCode) & "," & defaultData(defaultList.accName) & "," & defaultData(defaultList.chrCode) & "," & defaultData(defaultList.warehouse) & "," & defaultData(defaultList.ordCode) & "," & defaultData(defaultList.ordName) & "," & defaultData(defaultList.country) & "," & defaultData(defaultList.recName) & "," & defaultData(defaultList.phone) & "," & defaultData(defaultList.zip) & "," & defaultData(defaultList.address) & "," & defaultData(defaultList.refer) & ",'" & nowDate & "','" & sqlText(prodArray(itemCode.code, i)) & "','" & sqlText(prodArray(itemCode.name, i)) & "','" & sqlText(prodArray(itemCode.count, i)) & "','" & sqlText(prodArray(itemCode.face, i)) & "','" & sqlText(prodArray(itemCode.eye, i)) & "'," & inputInvoice & ",'" & sqlText(choiceNum) & "','" & sqlText(prodArray(itemCode.serialNum, i)) & "','release')"
                                 Else
-                                    DBCmd = "UPDATE " & applyOrderDB & " SET Shipment_Date = '" & nowDate & "', Item_Count = '" & sqlText(prodArray(2, i)) & "', Invoice_Number = " & inputInvoice & ", Packing_Code='" & sqlText(choiceNum) & "',Serial_Number='" & sqlText(prodArray(6, i)) & "',release_state='release' WHERE Order_Code = '" & sqlText(orderCode) & "' AND Item_Code = '" & sqlText(prodArray(0, i)) & "'"
+                                    DBCmd = "UPDATE " & applyOrderDB & " SET Shipment_Date = '" & nowDate & "', Item_Count = '" & sqlText(prodArray(itemCode.count, i)) & "', Invoice_Number = " & inputInvoice & ", Packing_Code='" & sqlText(choiceNum) & "',Serial_Number='" & sqlText(prodArray(itemCode.serialNum, i)) & "',release_state='release' WHERE Order_Code = '" & sqlText(orderCode) & "' AND Item_Code = '" & sqlText(prodArray(itemCode.code, i)) & "'"
                                 End If
                                 If DBCommand(DBCmd) = False Then
                                     errorOut("데이터오류")
@@ -100,7 +100,7 @@ Partial Public Class mainForm
                     ' Order_Code and Item_Code, and Item_Count is left as it is.
                     For i As Integer = 0 To prodArray.GetLength(1) - 1
 
-                        DBCmd = "UPDATE " & applyOrderDB & " SET Shipment_Date = '" & nowDate & "', Invoice_Number = " & inputInvoice & ", Packing_Code='" & sqlText(choiceNum) & "',Serial_Number='" & sqlText(prodArray(6, i)) & "',release_state='release' WHERE Order_Code = '" & sqlText(orderCode) & "' AND Item_Code = '" & sqlText(prodArray(0, i)) & "'"
+                        DBCmd = "UPDATE " & applyOrderDB & " SET Shipment_Date = '" & nowDate & "', Invoice_Number = " & inputInvoice & ", Packing_Code='" & sqlText(choiceNum) & "',Serial_Number='" & sqlText(prodArray(itemCode.serialNum, i)) & "',release_state='release' WHERE Order_Code = '" & sqlText(orderCode) & "' AND Item_Code = '" & sqlText(prodArray(itemCode.code, i)) & "'"
 
                         If DBCommand(DBCmd) = False Then
                             errorOut("등록오류")
@@ -202,20 +202,20 @@ Partial Public Class mainForm
             Next i
         Else
             For i As Integer = 0 To prodArray.GetLength(1) - 1
-                If prodArray(7, i) = 0 Then
+                If prodArray(itemCode.type, i) = 0 Then
                     If invoiceCode = "NULL" Then
-                        putContent = "{""expectedOutCount"":" & prodArray(2, i) & "," & """serialNumber"":""" & prodArray(6, i) & """}"
+                        putContent = "{""expectedOutCount"":" & prodArray(itemCode.count, i) & "," & """serialNumber"":""" & prodArray(itemCode.serialNum, i) & """}"
                     Else
-                        putContent = "{""expectedOutCount"":" & prodArray(2, i) & "," & """serialNumber"":""" & prodArray(6, i) & """,""invoiceNumber"":""" & invoiceCode & """}"
+                        putContent = "{""expectedOutCount"":" & prodArray(itemCode.count, i) & "," & """serialNumber"":""" & prodArray(itemCode.serialNum, i) & """,""invoiceNumber"":""" & invoiceCode & """}"
                     End If
                 Else
                     If invoiceCode = "NULL" Then
-                        putContent = "{""expectedOutCount"":" & prodArray(2, i) & "}"
+                        putContent = "{""expectedOutCount"":" & prodArray(itemCode.count, i) & "}"
                     Else
-                        putContent = "{""expectedOutCount"":" & prodArray(2, i) & ",""invoiceNumber"":""" & invoiceCode & """}"
+                        putContent = "{""expectedOutCount"":" & prodArray(itemCode.count, i) & ",""invoiceNumber"":""" & invoiceCode & """}"
                     End If
                 End If
-                apiResult = apiRequest_PUT(putContent, prodArray(10, i))
+                apiResult = apiRequest_PUT(putContent, prodArray(itemCode.id, i))
                 If apiResult = "-1" Then
                     errorOut("MES오류")
                     errorGen("MES에 해당 데이터가 존재하지 않습니다. 확인하여 주십시오.")
@@ -229,7 +229,7 @@ Partial Public Class mainForm
     Private Function apiItemReg(ByVal serStr As String, ByVal chkNum As Short, ByVal apiNum As Short) As String
         Try
             ' When row 7 is not 0, nothing is appended and serStr comes back unchanged.
-            If prodArray(7, chkNum) = 0 Then
+            If prodArray(itemCode.type, chkNum) = 0 Then
                 ' setNum is fixed from the original string and is not recounted as serStr is
                 ' shortened inside the loop.
                 Dim setNum As Short = UBound(Split(serStr, "/", -1), 1)
@@ -273,20 +273,20 @@ Partial Public Class mainForm
     Private Function mesDataReg(ByVal num As Short) As Boolean
         Dim putContent As String
         Dim apiResult As String
-        If prodArray(7, num) = 0 Then
+        If prodArray(itemCode.type, num) = 0 Then
             If invoiceCode = "NULL" Then
-                putContent = "{""expectedOutCount"":" & prodArray(2, num) & "," & """serialNumber"":""" & prodArray(6, num) & """}"
+                putContent = "{""expectedOutCount"":" & prodArray(itemCode.count, num) & "," & """serialNumber"":""" & prodArray(itemCode.serialNum, num) & """}"
             Else
-                putContent = "{""expectedOutCount"":" & prodArray(2, num) & "," & """serialNumber"":""" & prodArray(6, num) & """,""invoiceNumber"":""" & invoiceCode & """}"
+                putContent = "{""expectedOutCount"":" & prodArray(itemCode.count, num) & "," & """serialNumber"":""" & prodArray(itemCode.serialNum, num) & """,""invoiceNumber"":""" & invoiceCode & """}"
             End If
         Else
             If invoiceCode = "NULL" Then
-                putContent = "{""expectedOutCount"":" & prodArray(2, num) & "}"
+                putContent = "{""expectedOutCount"":" & prodArray(itemCode.count, num) & "}"
             Else
-                putContent = "{""expectedOutCount"":" & prodArray(2, num) & ",""invoiceNumber"":""" & invoiceCode & """}"
+                putContent = "{""expectedOutCount"":" & prodArray(itemCode.count, num) & ",""invoiceNumber"":""" & invoiceCode & """}"
             End If
         End If
-        apiResult = apiRequest_PUT(putContent, prodArray(10, num))
+        apiResult = apiRequest_PUT(putContent, prodArray(itemCode.id, num))
         If apiResult = "-1" Then
             errorOut("MES오류")
             errorGen("MES에 해당 데이터가 존재하지 않습니다. 확인하여 주십시오.")
@@ -350,7 +350,7 @@ Partial Public Class mainForm
             For i As Integer = 0 To prodArray.GetLength(1) - 1
                 DBCmd = "INSERT INTO " & applyHistoryDB &
 "(PackingCode,ItemCode,ItemCount,SerialNumber) " &
-"VALUE('" & sqlText(choiceNum) & "','" & sqlText(prodArray(0, i)) & "','" & sqlText(prodArray(2, i)) & "','" & sqlText(prodArray(6, i)) & "')"
+"VALUE('" & sqlText(choiceNum) & "','" & sqlText(prodArray(itemCode.code, i)) & "','" & sqlText(prodArray(itemCode.count, i)) & "','" & sqlText(prodArray(itemCode.serialNum, i)) & "')"
                 If DBCommand(DBCmd) = False Then
                     errorOut("등록오류")
                     errorGen("데이터 내역을 등록하는 과정에서 오류가 발생하였습니다.")
@@ -380,7 +380,7 @@ Partial Public Class mainForm
             Dim firstNum As String = Nothing
             Dim choiceNum As String = Nothing
             For i As Integer = 0 To prodArray.GetLength(1) - 1
-                Dim serialText As String = prodArray(6, i)
+                Dim serialText As String = prodArray(itemCode.serialNum, i)
                 ' Comparing a String with Nothing treats Nothing as empty, so empty serials are
                 ' skipped as well.
                 If serialText <> Nothing Then
@@ -459,7 +459,7 @@ Partial Public Class mainForm
     '스캔한 제품의 색상을 비교하는 함수
     Private Function prodScanCompare(ByVal prodNum As Short) As Boolean
         ' Returns True on a mismatch. Row 3 must equal setFace and row 4 must equal setEye.
-        If prodArray(3, prodNum) = setFace And prodArray(4, prodNum) = setEye Then
+        If prodArray(itemCode.face, prodNum) = setFace And prodArray(itemCode.eye, prodNum) = setEye Then
             Return False
         Else
             Return True

@@ -63,7 +63,7 @@ Partial Public Class mainForm
                 End If
                 Dim row As Integer = prodRowSearch()
                 If row = -1 Then Return False
-                prodArray(7, row) = 0
+                prodArray(itemCode.type, row) = 0
                 serialAdd(row)
                 successGen("확인 완료")
                 Return True
@@ -72,9 +72,9 @@ Partial Public Class mainForm
                 Dim comList As String = comCodeSearch()
                 If comList = "False" Then Return False
                 For i As Integer = 0 To prodArray.GetLength(1) - 1
-                    If Array.IndexOf(Split(comList, "/"), prodArray(0, i)) >= 0 And Val(prodArray(5, i)) < Val(prodArray(2, i)) Then
-                        prodArray(7, i) = 1
-                        prodArray(9, i) = setInfo(setInfoList.prodCode)
+                    If Array.IndexOf(Split(comList, "/"), prodArray(itemCode.code, i)) >= 0 And Val(prodArray(itemCode.chkCount, i)) < Val(prodArray(itemCode.count, i)) Then
+                        prodArray(itemCode.type, i) = 1
+                        prodArray(itemCode.prodCode, i) = setInfo(setInfoList.prodCode)
                         rowCountUp(i)
                         successGen("확인 완료")
                         Return True
@@ -121,7 +121,7 @@ Partial Public Class mainForm
     '스캔한 제품이 들어갈 첫 번째 행 (없으면 -1)
     Private Function prodRowSearch() As Integer
         For i As Integer = 0 To prodArray.GetLength(1) - 1
-            If Array.IndexOf(scanCode, prodArray(0, i)) >= 0 And Val(prodArray(5, i)) < Val(prodArray(2, i)) Then
+            If Array.IndexOf(scanCode, prodArray(itemCode.code, i)) >= 0 And Val(prodArray(itemCode.chkCount, i)) < Val(prodArray(itemCode.count, i)) Then
                 If prodScanCompare(i) = False Then Return i
             End If
         Next
@@ -132,8 +132,8 @@ Partial Public Class mainForm
 
     '스캔한 시리얼을 행에 추가 (row 6, 제품 코드, 인쇄 목록)
     Private Sub serialAdd(ByVal row As Integer)
-        prodArray(6, row) = If(prodArray(6, row) = Nothing, playCode, prodArray(6, row) & "/" & playCode)
-        prodArray(9, row) = setInfo(setInfoList.prodCode)
+        prodArray(itemCode.serialNum, row) = If(prodArray(itemCode.serialNum, row) = Nothing, playCode, prodArray(itemCode.serialNum, row) & "/" & playCode)
+        prodArray(itemCode.prodCode, row) = setInfo(setInfoList.prodCode)
         rowCountUp(row)
         If ckbPrinter.Checked Then
             If printSerial Is Nothing OrElse printSerial(0) <> Nothing Then
@@ -145,19 +145,19 @@ Partial Public Class mainForm
 
     '행 수량 1 증가 및 표시
     Private Sub rowCountUp(ByVal row As Integer)
-        prodArray(5, row) = Val(prodArray(5, row)) + 1
+        prodArray(itemCode.chkCount, row) = Val(prodArray(itemCode.chkCount, row)) + 1
         rowCountOut(row)
     End Sub
 
     '행 수량 표시, 전체 스캔 수량 갱신
     Private Sub rowCountOut(ByVal row As Integer)
-        txbArrayList(row, 2).Text = prodArray(5, row)
+        txbArrayList(row, 2).Text = prodArray(itemCode.chkCount, row)
         For c As Integer = 0 To 2
-            txbArrayList(row, c).BackColor = If(Val(prodArray(5, row)) = Val(prodArray(2, row)), Color.LightGreen, Color.Yellow)
+            txbArrayList(row, c).BackColor = If(Val(prodArray(itemCode.chkCount, row)) = Val(prodArray(itemCode.count, row)), Color.LightGreen, Color.Yellow)
         Next
         tgtFullCount = 0
         For i As Integer = 0 To prodArray.GetLength(1) - 1
-            tgtFullCount += Val(prodArray(5, i))
+            tgtFullCount += Val(prodArray(itemCode.chkCount, i))
         Next
     End Sub
 
@@ -225,7 +225,7 @@ Partial Public Class mainForm
             For r As Integer = 0 To 10
                 prodArray(r, i) = rows(i)(r)
             Next
-            nowFullCount += Val(prodArray(2, i))
+            nowFullCount += Val(prodArray(itemCode.count, i))
         Next
         Return True
     End Function
@@ -233,7 +233,7 @@ Partial Public Class mainForm
     '같은 전표에서 이미 스캔한 시리얼인지 확인
     Private Function serialDupCheck() As Boolean
         For i As Integer = 0 To prodArray.GetLength(1) - 1
-            If Array.IndexOf(Split(prodArray(6, i) & "", "/"), playCode) >= 0 Then
+            If Array.IndexOf(Split(prodArray(itemCode.serialNum, i) & "", "/"), playCode) >= 0 Then
                 errorOut("중복스캔")
                 errorGen("이미 스캔한 제품입니다. 번호를 확인하여 주십시오.")
                 Return True
@@ -252,8 +252,8 @@ Partial Public Class mainForm
         '이미 완료된 세트 수를 작업 수량으로 (모두 완료된 전표는 PKCodeCheck에서 거부됨)
         MasWorkCheck()
         For i As Integer = 0 To prodArray.GetLength(1) - 1
-            prodArray(7, i) = If(CDbl(prodArray(3, i)) = -1 And CDbl(prodArray(4, i)) = -1, 1, 0)
-            txbArrayList(i, 2).Text = prodArray(5, i)
+            prodArray(itemCode.type, i) = If(CDbl(prodArray(itemCode.face, i)) = -1 And CDbl(prodArray(itemCode.eye, i)) = -1, 1, 0)
+            txbArrayList(i, 2).Text = prodArray(itemCode.chkCount, i)
         Next
         tgtFullCount = 0
         nowFullCountBack = nowFullCount
@@ -269,7 +269,7 @@ Partial Public Class mainForm
         End If
         serialAdd(row)
         For i As Integer = 0 To prodArray.GetLength(1) - 1
-            If prodArray(7, i) = 1 Then rowCountOut(i)
+            If prodArray(itemCode.type, i) = 1 Then rowCountOut(i)
         Next
         Return True
     End Function
@@ -309,16 +309,16 @@ Partial Public Class mainForm
         Dim columns() As String = weightSerialColumns()
         nowDeviceCount = 0
         For i As Integer = 0 To prodArray.GetLength(1) - 1
-            If prodArray(7, i) = 0 Then
-                Dim serials As String = DBQueryScalar("SELECT " & columns(CInt(Val(prodArray(9, i)))) & " FROM " & applySalesDB & " WHERE PackingCode = @p0", weightPackCode)
+            If prodArray(itemCode.type, i) = 0 Then
+                Dim serials As String = DBQueryScalar("SELECT " & columns(CInt(Val(prodArray(itemCode.prodCode, i)))) & " FROM " & applySalesDB & " WHERE PackingCode = @p0", weightPackCode)
                 If serials = "False" Or serials = "0" Or serials = "" Then
                     errorOut("시리얼오류")
                     errorGen("패킹에 저장된 시리얼 번호를 불러올 수 없습니다.")
                     Return True
                 End If
-                prodArray(6, i) = serials.Replace(",", "/")
-                prodArray(5, i) = UBound(Split(prodArray(6, i), "/")) + 1
-                nowDeviceCount += prodArray(5, i)
+                prodArray(itemCode.serialNum, i) = serials.Replace(",", "/")
+                prodArray(itemCode.chkCount, i) = UBound(Split(prodArray(itemCode.serialNum, i), "/")) + 1
+                nowDeviceCount += prodArray(itemCode.chkCount, i)
                 rowCountOut(i)
             End If
         Next
@@ -329,8 +329,8 @@ Partial Public Class mainForm
     Private Function comCountSet() As Boolean
         If prodArray.GetLength(1) = 0 Then Return True
         For i As Integer = 0 To prodArray.GetLength(1) - 1
-            If prodArray(7, i) = 1 Then
-                prodArray(5, i) = prodArray(2, i)
+            If prodArray(itemCode.type, i) = 1 Then
+                prodArray(itemCode.chkCount, i) = prodArray(itemCode.count, i)
                 rowCountOut(i)
             End If
         Next
@@ -340,9 +340,9 @@ Partial Public Class mainForm
     '패킹 수량이 전표와 다르면 True
     Private Function countCompare() As Boolean
         For i As Integer = 0 To prodArray.GetLength(1) - 1
-            If Val(prodArray(5, i)) <> Val(prodArray(2, i)) Then
+            If Val(prodArray(itemCode.chkCount, i)) <> Val(prodArray(itemCode.count, i)) Then
                 errorOut("수량불일치")
-                errorGen("패킹 수량이 전표 수량과 맞지 않습니다. (" & prodArray(1, i) & ")")
+                errorGen("패킹 수량이 전표 수량과 맞지 않습니다. (" & prodArray(itemCode.name, i) & ")")
                 Return True
             End If
         Next

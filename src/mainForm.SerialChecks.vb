@@ -342,9 +342,9 @@ Partial Public Class mainForm
                 ' 7. Slots 5, 6 and 8 are left empty.
                 For y = 2 To 8
                     If y = 8 Then
-                        prodArray(7, i) = dgvEvent.Rows(t).Cells(y).Value
+                        prodArray(itemCode.type, i) = dgvEvent.Rows(t).Cells(y).Value
                     ElseIf y = 7 Then
-                        prodArray(9, i) = dgvEvent.Rows(t).Cells(y).Value
+                        prodArray(itemCode.prodCode, i) = dgvEvent.Rows(t).Cells(y).Value
                     Else
                         prodArray(y - 2, i) = dgvEvent.Rows(t).Cells(y).Value
 
