@@ -207,7 +207,7 @@ Partial Public Class mainForm
     'salespacking 수집 데이터 업데이트 역할
     Private Function saveDBUpdate() As Boolean
         '현재 일자 데이터 취득
-        Dim currentTime As String = Format(Now, "yyyy") & "-" & Format(Now, "MM") & "-" & Format(Now, "dd")
+        Dim todayDate As String = Format(Now, "yyyy") & "-" & Format(Now, "MM") & "-" & Format(Now, "dd")
 
         ' True selects the day totals loaded by saveDBInsert and raised by saveDBCount.
         DBCmd = dbCountReg(applyCountDB, True)
@@ -219,7 +219,7 @@ Partial Public Class mainForm
         Else
             ' dbCountReg starts at index 1, so the packing count at index 0 is added here from the
             ' day total.
-            DBCmd = DBCmd & "," & countCommand(prodDB.packingCount) & " = '" & prodDBCount(prodDB.packingCount) & "' WHERE DATETIME = '" & currentTime & "'"
+            DBCmd = DBCmd & "," & countCommand(prodDB.packingCount) & " = '" & prodDBCount(prodDB.packingCount) & "' WHERE DATETIME = '" & todayDate & "'"
 
             If DBCommand(DBCmd) Then
                 Return False

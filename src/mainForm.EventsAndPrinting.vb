@@ -67,8 +67,7 @@ Partial Public Class mainForm
 
     Private Sub dgvSearch_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvSearch.CellClick '검색결과 클릭시 해당 행의 정보값 읽기 및 텍스트박스에 출력
         ' Reads the selected row rather than e.RowIndex.
-        Dim clickRow As Integer = dgvSearch.SelectedRows(0).Index
-        Call prodInfoOut(clickRow)
+        Call prodInfoOut(dgvSearch.SelectedRows(0).Index)
     End Sub
 
     Private Sub prodInfoOut(ByVal selNum As Integer)
@@ -616,9 +615,8 @@ Partial Public Class mainForm
                     Dim doc As Document = New Document
                     doc.Open(txblabelAd.Text)
                     Try
-                        Dim setprint As Boolean = doc.SetPrinter(txbPrintName.Text, True)
                         ' SetPrinter returning False stops the job before anything is printed.
-                        If setprint = False Then
+                        If doc.SetPrinter(txbPrintName.Text, True) = False Then
                             Call errorOut("인쇄오류")
                             Call errorGen("프린터가 인쇄할 준비를 하지 못했습니다.")
                             Return False
@@ -670,8 +668,7 @@ Partial Public Class mainForm
         pd.PrinterSettings = prn
         ' The first failing serial stops the loop, and serials already sent stay printed.
         For A = 0 To printSerial.Length - 1
-            Dim strCommand As String = zebraPrintCode(printSerial(A))
-            If zebraPrinterClass.SendStringToPrinter(txbPrintName.Text, strCommand) = False Then
+            If zebraPrinterClass.SendStringToPrinter(txbPrintName.Text, zebraPrintCode(printSerial(A))) = False Then
                 Call errorOut("인쇄오류") '오류발생시 텍스트 표시
                 Call errorGen("제브라 프린터 사용중 오류가 발생하였습니다.")
                 Return False

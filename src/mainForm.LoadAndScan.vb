@@ -61,7 +61,7 @@ Partial Public Class mainForm
 
 
     Dim prodInfoWidth(2) As Int16
-    Dim prodInfoRow(2) As Int16
+    Dim prodInfoLeft(2) As Int16
 
     Public Sub New()
         InitializeComponent()
@@ -181,12 +181,12 @@ Partial Public Class mainForm
         Dim resultList(0) As String
         Dim resultCount As Int16 = 0
         Dim eventString As String
-        Dim nullCheck As Boolean = False
+        Dim alreadyListed As Boolean = False
 
         cboPacking.Items.Clear()
         If dgvEvent.Rows.Count > 1 Then
             For i = 0 To dgvEvent.Rows.Count - 2
-                nullCheck = False
+                alreadyListed = False
                 eventString = dgvEvent.Rows(i).Cells(1).Value.ToString
                 If i = 0 Then
                     ReDim resultList(resultCount)
@@ -195,12 +195,12 @@ Partial Public Class mainForm
                 Else
                     For j = 0 To resultList.Length - 1
                         If resultList(j) = eventString Then
-                            nullCheck = True
+                            alreadyListed = True
                             Exit For
                         End If
                     Next j
                 End If
-                If nullCheck = False Then
+                If alreadyListed = False Then
                     ReDim Preserve resultList(resultCount)
                     resultList(resultCount) = eventString
                     cboPacking.Items.Add(eventString)

@@ -16,7 +16,7 @@ Partial Public Class mainForm
 
             ' Month, day and time are not zero-padded here, unlike the monthly file's date, so
             ' file names vary in length.
-            Dim logDataNow As String = Year(Now) & "-" & Month(Now) & "-" & Microsoft.VisualBasic.Day(Now)
+            Dim logDateNow As String = Year(Now) & "-" & Month(Now) & "-" & Microsoft.VisualBasic.Day(Now)
             Dim logTimeNow As String = Microsoft.VisualBasic.Hour(Now) & ":" & Minute(Now) & ":" & Second(Now)
 
             Dim logTitle As String =
@@ -42,7 +42,7 @@ Partial Public Class mainForm
             logFilePath = AppDomain.CurrentDomain.BaseDirectory & "\LogDataPack"
             dirUse(logFilePath)
 
-            logFileName = logFilePath & "\" & logDataNow & ".csv"
+            logFileName = logFilePath & "\" & logDateNow & ".csv"
 
             Dim logDataStr As String = logDataSet()
 
@@ -84,13 +84,13 @@ Partial Public Class mainForm
             ' and serial pairs, then 89 accessory counts follow. The loop bounds and column order
             ' must match logTitle.
             For logCnt = 0 To 16 Step 1
-                localDataSet = saveLocalData(localDataSet, prodInCount(logCnt))
+                localDataSet = appendField(localDataSet, prodInCount(logCnt))
                 If logCnt <> 0 Then
-                    localDataSet = saveLocalData(localDataSet, prodInSerial(logCnt))
+                    localDataSet = appendField(localDataSet, prodInSerial(logCnt))
                 End If
             Next
             For logCnt = 0 To 88 Step 1
-                localDataSet = saveLocalData(localDataSet, comInCount(logCnt))
+                localDataSet = appendField(localDataSet, comInCount(logCnt))
             Next
             logDataSet = localDataSet
         Catch e As Exception
@@ -266,14 +266,14 @@ Partial Public Class mainForm
                 ' today's monthly row holds the day's total. Calling this twice for one packing
                 ' counts it twice.
                 prodComCount(packingCount) += prodInCount(packingCount)
-                localDataPacking = saveLocalData(localDataPacking, prodComCount(packingCount))
+                localDataPacking = appendField(localDataPacking, prodComCount(packingCount))
             Next
 
             ' The 17 product totals and 89 accessory totals must keep the order of
             ' localDataTitle's columns.
             For comCount = 0 To 88 Step 1
                 comComCount(comCount) += comInCount(comCount)
-                localDataPacking = saveLocalData(localDataPacking, comComCount(comCount))
+                localDataPacking = appendField(localDataPacking, comComCount(comCount))
             Next
 
             saveLocalCount = localDataPacking
@@ -282,13 +282,13 @@ Partial Public Class mainForm
         End Try
     End Function
 
-    Private Function saveLocalData(str As String, data As String) As String
+    Private Function appendField(str As String, data As String) As String
         ' In VB, "= Nothing" is also true for an empty string, so the first value never gets a
         ' leading comma.
         If str = Nothing Then
-            saveLocalData = data
+            appendField = data
         Else
-            saveLocalData = str & "," & data
+            appendField = str & "," & data
         End If
     End Function
 
@@ -433,8 +433,7 @@ Partial Public Class mainForm
                 ' Unit weight times quantity, rounded by CShort to even on halves: 125.5 × 3 =
                 ' 376.5 becomes 376. Val turns text it can't parse into 0. A product above 32767
                 ' throws, and the Catch below reports the failure.
-                Dim prodWeight As Short = CShort(Val(weightData) * Val(prodArray(itemCode.count, prodCnt)))
-                weightSum += prodWeight
+                weightSum += CShort(Val(weightData) * Val(prodArray(itemCode.count, prodCnt)))
             Next
             weightSelect = False
         Catch ex As Exception

@@ -185,7 +185,6 @@ Partial Public Class mainForm
     ''' </summary>
     Private Function mesRunning() As Boolean
         Dim orderURL As String
-        Dim parseResult As Boolean
 
         If mesDateSet() Then
             errorOut("등록오류")
@@ -206,9 +205,7 @@ Partial Public Class mainForm
             Return False
         End If
 
-        parseResult = mesParsing(apiResultJson)
-
-        If parseResult Then
+        If mesParsing(apiResultJson) Then
             Return False
         End If
 
@@ -218,20 +215,18 @@ Partial Public Class mainForm
     End Function
 
     Private Function mesDateSet() As Boolean
-        Dim dateCount As String = playCode
-
-        If UBound(Split(dateCount, codeState(codeStateList.MES))) > 0 Then
-            If UBound(Split(dateCount, "-")) > 0 Then
+        If UBound(Split(playCode, codeState(codeStateList.MES))) > 0 Then
+            If UBound(Split(playCode, "-")) > 0 Then
                 ' The length assumes the MES identifier starts at position 1. For example, a
                 ' 2-character identifier and "-" at position 9 give 9 - 2 - 1 = 6 characters from
                 ' position 3.
-                Dim yearNum As String = Mid(dateCount, InStr(dateCount, codeState(codeStateList.MES)) + codeState(codeStateList.MES).Length, InStr(dateCount, "-") - codeState(codeStateList.MES).Length - 1)
+                Dim dateText As String = Mid(playCode, InStr(playCode, codeState(codeStateList.MES)) + codeState(codeStateList.MES).Length, InStr(playCode, "-") - codeState(codeStateList.MES).Length - 1)
                 ' Only six digits read as YYMMDD are accepted, and "20" is prefixed to the year.
                 ' Digits that are not a date make Convert.ToDateTime throw, and this method does
                 ' not catch it.
-                If yearNum.Length = 6 Then
-                    yearNum = 20 & Mid(yearNum, 1, 2) & "-" & Mid(yearNum, 3, 2) & "-" & Mid(yearNum, 5, 2)
-                    mesDate = Convert.ToDateTime(yearNum)
+                If dateText.Length = 6 Then
+                    dateText = 20 & Mid(dateText, 1, 2) & "-" & Mid(dateText, 3, 2) & "-" & Mid(dateText, 5, 2)
+                    mesDate = Convert.ToDateTime(dateText)
                     Return False
                 End If
             End If
@@ -262,14 +257,14 @@ Partial Public Class mainForm
     Private Function mesParsing(ByVal pData As String) As Boolean
         Try
             Dim Jobj As JObject
-            Dim Jobj2 As JObject
-            Dim Jobj3 As JObject
+            Dim itemObj As JObject
+            Dim partnerObj As JObject
 
             Dim Jobj_Array As JArray
 
             Dim tmpData As String
-            Dim tmp2Data As String
-            Dim tmp3Data As String
+            Dim itemJson As String
+            Dim partnerJson As String
 
             Dim pListCount As Short = 0
             Dim dataErr As Boolean = False
@@ -332,22 +327,22 @@ Partial Public Class mainForm
                             apiData(apiDataList.address) = Jobj.SelectToken(apiCommand(parsingCode.address)).ToString          '배송주소
                             prodArray(itemCode.count, pListCount) = Jobj_Array(apiArrayCount)(apiCommand(parsingCode.itemcount)).ToString    '출고예정수량 설정
                             apiData(apiDataList.regData) = Jobj_Array(apiArrayCount)(apiCommand(parsingCode.regDate)).ToString  '주문예정일시
-                            tmp3Data = Jobj_Array(apiArrayCount)(apiCommand(parsingCode.account)).ToString   '거래처
+                            partnerJson = Jobj_Array(apiArrayCount)(apiCommand(parsingCode.account)).ToString   '거래처
 
-                            If tmp3Data <> Nothing Then '거래처 => code name
-                                Jobj3 = JObject.Parse(tmp3Data)
-                                apiData(apiDataList.accountCode) = Jobj3.SelectToken(apiCommand(parsingCode.code)).ToString
-                                apiData(apiDataList.accountName) = Jobj3.SelectToken(apiCommand(parsingCode.name)).ToString
+                            If partnerJson <> Nothing Then '거래처 => code name
+                                partnerObj = JObject.Parse(partnerJson)
+                                apiData(apiDataList.accountCode) = partnerObj.SelectToken(apiCommand(parsingCode.code)).ToString
+                                apiData(apiDataList.accountName) = partnerObj.SelectToken(apiCommand(parsingCode.name)).ToString
                             Else
                                 apiData(apiDataList.accountCode) = String.Empty
                                 apiData(apiDataList.accountName) = String.Empty
                             End If
 
-                            tmp2Data = Jobj_Array(apiArrayCount)(apiCommand(parsingCode.item)).ToString '제품 리스트 데이터를 가져옴
-                            If tmp2Data <> Nothing Then '제품리스트가 null이 아니면
-                                Jobj2 = JObject.Parse(tmp2Data)
-                                prodArray(itemCode.code, pListCount) = Jobj2.SelectToken(apiCommand(parsingCode.code)).ToString  '제품 코드 설정
-                                prodArray(itemCode.name, pListCount) = Jobj2.SelectToken(apiCommand(parsingCode.name)).ToString  '제품 명칭 설정
+                            itemJson = Jobj_Array(apiArrayCount)(apiCommand(parsingCode.item)).ToString '제품 리스트 데이터를 가져옴
+                            If itemJson <> Nothing Then '제품리스트가 null이 아니면
+                                itemObj = JObject.Parse(itemJson)
+                                prodArray(itemCode.code, pListCount) = itemObj.SelectToken(apiCommand(parsingCode.code)).ToString  '제품 코드 설정
+                                prodArray(itemCode.name, pListCount) = itemObj.SelectToken(apiCommand(parsingCode.name)).ToString  '제품 명칭 설정
                             Else
                                 errorOut("등록오류")
                                 errorGen("등록 데이터 중 제품이 등록되어 있지 않는 항목이 존재합니다.")
@@ -519,7 +514,7 @@ Partial Public Class mainForm
 
             End If
 
-            Dim dataCnt As Integer = 0
+            Dim rowTop As Integer = 0
 
             ReDim txbArrayList(0 To prodArray.GetLength(1) - 1, 0 To 2)
 
@@ -533,10 +528,10 @@ Partial Public Class mainForm
                     If pRow = 0 Then
                         ' Rows are 60 px apart (50 px height plus a 10 px gap) starting at y = 5,
                         ' so row 2 sits at y = 125.
-                        dataCnt = 5 '레이아웃 맞추기
+                        rowTop = 5 '레이아웃 맞추기
                     Else
                         If CTCount = 0 Then
-                            dataCnt += prodInfoHeight + locplus
+                            rowTop += prodInfoHeight + locplus
                         End If
                     End If
 
@@ -549,7 +544,7 @@ Partial Public Class mainForm
                     With dynamTB
                         .Font = New Font("한컴 고딕", 28, FontStyle.Bold)
                         .Size = New Size(prodInfoWidth(CTCount), prodInfoHeight)
-                        .Location = New Point(prodInfoRow(CTCount), dataCnt)
+                        .Location = New Point(prodInfoLeft(CTCount), rowTop)
 
                         If CTCount = 0 Or CTCount = 1 Then
                             '이름 또는 코드
@@ -711,10 +706,10 @@ Partial Public Class mainForm
         prodInfoWidth(1) = 110
         prodInfoWidth(2) = 110
 
-        prodInfoRow(0) = 5
+        prodInfoLeft(0) = 5
         ' Each column starts just after the previous one: 5 + 710 + 3 = 718, then 718 + 110 = 828.
-        prodInfoRow(1) = 718
-        prodInfoRow(2) = 828
+        prodInfoLeft(1) = 718
+        prodInfoLeft(2) = 828
 
         saveCommand(saveList.comport) = "ComportConfig"
         saveCommand(saveList.ckbData) = "CheckConfig"

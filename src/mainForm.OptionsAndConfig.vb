@@ -196,10 +196,8 @@ Partial Public Class mainForm
             cmdSerial.Text = "연결"
         Else '연결 버튼
             weightForm.cmdSerialPort.Close()
-            ' With nothing selected this is Nothing, which openSerial reports as an unset port.
-            Dim 시리얼포트 As String = cboComPort.SelectedItem
-
-            openSerial(시리얼포트)
+            ' With nothing selected the port is Nothing, which openSerial reports as an unset port.
+            openSerial(cboComPort.SelectedItem)
 
             cmdSerial.Text = "스캔"
             ' The mode file, which carries the port name, is written whatever openSerial returned.
@@ -446,9 +444,8 @@ Partial Public Class mainForm
         Try
             Dim filepath As String = AppDomain.CurrentDomain.BaseDirectory + "\Config"
             Dim filefullname As String = filepath + "\" + saveCommand(saveType) + ".ini"
-            Dim oolength As Int16
+            Dim lastField As Int16
             Dim readdata As String = Nothing
-            Dim editdata As String = Nothing
             Call dirUse(filepath)
             If System.IO.File.Exists(filefullname) Then
                 readdata = System.IO.File.ReadAllText(filefullname, Encoding.UTF8)
@@ -457,11 +454,11 @@ Partial Public Class mainForm
                     Select Case saveType 'CONFIG 저장 타입별 저장 방식 순서
                         Case saveList.ckbData
                             '환경설정
-                            oolength = UBound(Strings.Split(readdata, "^"))
+                            lastField = UBound(Strings.Split(readdata, "^"))
                             ' A file with no "^" is ignored for this type.
-                            If oolength > 0 Then
-                                For i As Integer = 0 To oolength
-                                    If i = oolength Then
+                            If lastField > 0 Then
+                                For i As Integer = 0 To lastField
+                                    If i = lastField Then
                                         ' Assigning the text "True" or "False" to Checked converts
                                         ' it. Any other text throws and is reported by the Catch.
                                         optionCkb(i).Checked = readdata
@@ -496,23 +493,23 @@ Partial Public Class mainForm
 
                         Case saveList.comport
 
-                            ' oolength is the number of "^" separators, so a file with six fields
+                            ' lastField is the number of "^" separators, so a file with six fields
                             ' gives 5. Each pass takes the text before the first "^", and the last
                             ' pass takes whatever is left. Unlike types 0, 2 and 3, a file with a
                             ' single field is still read.
-                            oolength = UBound(Strings.Split(readdata, "^"))
+                            lastField = UBound(Strings.Split(readdata, "^"))
                             Dim dataEdit As String
-                            Dim ckbweightcom As String = ""
+                            Dim savedPort As String = ""
                             '시리얼명^모드값(num)^모드버전(num)^무게감설정
-                            For a As Integer = 0 To oolength
-                                If a = oolength Then
+                            For a As Integer = 0 To lastField
+                                If a = lastField Then
                                     dataEdit = Mid(readdata, 1, readdata.Length)
                                 Else
                                     dataEdit = Mid(readdata, 1, InStr(readdata, "^") - 1)
                                     readdata = Mid(readdata, InStr(readdata, "^") + 1, readdata.Length)
                                 End If
                                 If a = 0 Then
-                                    ckbweightcom = dataEdit
+                                    savedPort = dataEdit
                                     ' The list is refilled only while weight is on. Otherwise the
                                     ' saved port stays unselected, though it is still opened below
                                     ' only if weight is on.
@@ -594,22 +591,22 @@ Partial Public Class mainForm
                                     errorGen("Config 파일을 불러오는 과정에서 오류가 발생하였습니다.")
                                 End If
                             Next
-                            If ckbweightcom <> "" Then
+                            If savedPort <> "" Then
                                 If ckbWeight.Checked Then
                                     Application.DoEvents()
                                     ' The port opens only after every field is read. openSerial
                                     ' checks rdbWeightQW to pick the port and its settings, and
                                     ' field 3 sets that radio.
-                                    openSerial(ckbweightcom)
+                                    openSerial(savedPort)
                                 End If
                             End If
 
                         Case saveList.divideCode
                             '세션변수
-                            oolength = UBound(Strings.Split(readdata, "^"))
-                            If oolength > 0 Then
-                                For i As Integer = 0 To oolength
-                                    If i = oolength Then
+                            lastField = UBound(Strings.Split(readdata, "^"))
+                            If lastField > 0 Then
+                                For i As Integer = 0 To lastField
+                                    If i = lastField Then
                                         optionTxb(i).Text = readdata
                                     Else
                                         ' Fields go to optionTxb by position, so its order must
@@ -621,12 +618,12 @@ Partial Public Class mainForm
                             End If
                         Case saveList.print
                             '프린터
-                            oolength = UBound(Strings.Split(readdata, "^"))
-                            If oolength > 0 Then
-                                For i As Integer = 0 To oolength
+                            lastField = UBound(Strings.Split(readdata, "^"))
+                            If lastField > 0 Then
+                                For i As Integer = 0 To lastField
                                     ' The last field is the paper size: 0 selects 20 and 1 selects
                                     ' 30. Any other value leaves both radios unchanged.
-                                    If i = oolength Then 'paper
+                                    If i = lastField Then 'paper
                                         If IsNumeric(readdata) Then
                                             If readdata = 0 Then
                                                 rdbPaper20.Checked = True
@@ -757,8 +754,7 @@ Partial Public Class mainForm
         If txbEvSearch.Text.Replace(" ", "") = "" Then
             MsgBox("검색하고자 하는 물품을 입력하여 주십시오.", MsgBoxStyle.Exclamation)
         Else
-            Dim searchText As String = txbEvSearch.Text
-            Call eventProdSearch(searchText)
+            Call eventProdSearch(txbEvSearch.Text)
         End If
     End Sub
 

@@ -315,7 +315,7 @@ Partial Public Class mainForm
     ''' </summary>
     Private Function packingSetting() As Boolean
         Dim i As Integer = 0
-        Dim ErrType As Boolean = False
+        Dim rowFound As Boolean = False
 
 
         '해당 설정에 따른 프로딕 세팅
@@ -356,11 +356,11 @@ Partial Public Class mainForm
                     End If
                 Next
                 i += 1
-                ErrType = True
+                rowFound = True
             End If
         Next
 
-        If ErrType Then
+        If rowFound Then
             Return False
         Else
             errorOut("등록오류")
