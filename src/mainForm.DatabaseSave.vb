@@ -21,12 +21,12 @@ Partial Public Class mainForm
             ' Comparing a String to Nothing treats Nothing as "", so this skips null and empty
             ' values. The Replace also skips values made only of spaces.
             If prodInSerial(prodDB.proset) <> Nothing Then
-                If prodInSerial(prodDB.proset).ToString.Replace(" ", "") <> "" Then
+                If prodInSerial(prodDB.proset).Replace(" ", "") <> "" Then
                     mainProd = prodInSerial(prodDB.proset)
                 End If
             End If
             If prodInSerial(prodDB.luxset) <> Nothing Then
-                If prodInSerial(prodDB.luxset).ToString.Replace(" ", "") <> "" Then
+                If prodInSerial(prodDB.luxset).Replace(" ", "") <> "" Then
                     If mainProd = Nothing Then
                         mainProd = prodInSerial(prodDB.luxset)
                     Else

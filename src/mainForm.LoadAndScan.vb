@@ -129,7 +129,7 @@ Partial Public Class mainForm
             Dim FileName As String
             Dim Reader As String
 
-            Dim nowYear As String = CStr(Year(Now))
+            Dim nowYear As String = Year(Now)
             Dim NowMonth As String = Format(Now, "MM")
             Dim NowDate As String = Format(Now, "dd")
             Dim CheckDate As String = nowYear & "-" & NowMonth & "-" & NowDate
@@ -229,7 +229,7 @@ Partial Public Class mainForm
                 autoCount = -1
                 errorGen("포장하려는 수량을 알 수 없습니다. 확인하여 주십시오.")
             ElseIf autoCount = 0 Then
-                autoCount = CInt(Val(txbAutoCount.Text))
+                autoCount = Val(txbAutoCount.Text)
             End If
 
             If rdbMode2.Checked And rdbAuto2.Checked Then

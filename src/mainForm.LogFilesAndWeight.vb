@@ -412,7 +412,7 @@ Partial Public Class mainForm
             For prodCnt = 0 To prodArray.GetLength(1) - 1 Step 1
                 ' A type value of 0 reads the weight from the product list, and any other value
                 ' reads from the component list.
-                If CDbl(prodArray(itemCode.type, prodCnt)) = 0 Then
+                If prodArray(itemCode.type, prodCnt) = 0 Then
                     weightTable = mySQLAddress.applyPlistDB
                 Else
                     weightTable = mySQLAddress.applyClistDB
@@ -486,7 +486,7 @@ Partial Public Class mainForm
             Exit Sub
         End If
 
-        If CDbl(orderCount) > 0 Then
+        If orderCount > 0 Then
             ' The order rows are kept. Invoice, packing code, serial and release state are
             ' cleared, so the rows can be packed again.
             DBCmd = "UPDATE " & mySQLAddress.applyOrderDB & " SET Invoice_Number = NULL, Packing_Code = NULL, Serial_Number = NULL, release_state = NULL WHERE Packing_Code = '" & Replace(packnum, "'", "''") & "'"
@@ -503,7 +503,7 @@ Partial Public Class mainForm
             Exit Sub
         End If
 
-        If CDbl(packCount) > 0 Then
+        If packCount > 0 Then
             ' The sales rows for this packing code are deleted, not cleared.
             DBCmd = "DELETE FROM " & mySQLAddress.applySalesDB & " WHERE PackingCode = '" & Replace(packNum, "'", "''") & "'"
             If mySQLModule.DBCommand(DBCmd) = False Then

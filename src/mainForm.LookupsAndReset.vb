@@ -21,9 +21,9 @@ Partial Public Class mainForm
     '세트 구성 부품 확인
     Private Function serialSearch() As Boolean
         '모델 정보 확인
-        If CDbl(modelNum) = 1 Or CDbl(modelNum) = 2 Or CDbl(modelNum) = 4 Then
+        If modelNum = 1 Or modelNum = 2 Or modelNum = 4 Then
             '제품이 세트 일 경우
-            If CDbl(typeNum) = 0 Then
+            If typeNum = 0 Then
                 '세트 코드에 대한 부품 검색
                 DBCmd = "SELECT FaceCart_SN,EyeCart_SN FROM " & mySQLAddress.applyProdDB & " WHERE Product_SN = '" & sqlValue(playCode) & "'"
                 If mySQLModule.DBQueryReader(DBCmd) <> 0 Then
@@ -43,14 +43,14 @@ Partial Public Class mainForm
                     errorGen("제품의 정보 입력 데이터가 존재하지 않습니다. 정보입력을 진행하여 주십시오.")
                     Return False
                 End If
-            ElseIf CDbl(typeNum) = 1 Then
+            ElseIf typeNum = 1 Then
                 '제품이 페이스 일 경우
                 setInfo(setInfoList.topSerial) = playCode
                 ' The text "NULL" marks an unused slot. shotSearch treats the product as a set
                 ' only when slots 0 to 2 all differ from "NULL".
                 setInfo(setInfoList.midSerial) = "NULL"
                 setInfo(setInfoList.botSerial) = "NULL"
-            ElseIf CDbl(typeNum) = 2 Then
+            ElseIf typeNum = 2 Then
                 '제품이 아이 일 경우
                 setInfo(setInfoList.topSerial) = "NULL"
                 setInfo(setInfoList.midSerial) = playCode
@@ -149,7 +149,7 @@ Partial Public Class mainForm
             Dim dataLeng As Integer = 0
             ' The 11th character of the code must be a digit. A shorter code or a non-digit makes
             ' the conversion throw, which the Catch reports as a list error.
-            Dim colorNum As Short = CType(Mid(playCode, 11, 1), Short)
+            Dim colorNum As Short = Mid(playCode, 11, 1)
             DBCmd = "SELECT ItemCode,ProdCode,FaceShot,EyeShot FROM " & mySQLAddress.applyPlistDB & " WHERE ModelNum = '" & sqlValue(modelNum) & "' AND TypeNum = '" & sqlValue(typeNum) & "' AND ColorNum = '" & colorNum & "'"
 
             If mySQLModule.DBQueryReader(DBCmd) <> 0 Then
@@ -194,7 +194,7 @@ Partial Public Class mainForm
 
         ' The window runs from the code's date to the next day, with the dates in the text form
         ' VB's conversion produces.
-        orderURL = "createdAtFrom=" & CType(mesDate, String) & "&" & "createdAtTo=" & CType(mesDate.AddDays(1), String)
+        orderURL = "createdAtFrom=" & mesDate & "&" & "createdAtTo=" & mesDate.AddDays(1)
 
         Dim apiResultJson As String = mesAPIModule.apiRequest_GET(apiItemOutURL, orderURL)
 
@@ -452,9 +452,9 @@ Partial Public Class mainForm
         If DBQueryReader(DBCmd) <> 0 Then
             pListCount = 0
 
-            ReDim prodArray(0 To 10, 0 To CType(sqlDataQuery.Length / 6 - 1, Integer))
+            ReDim prodArray(0 To 10, 0 To sqlDataQuery.Length / 6 - 1)
 
-            For i As Integer = 0 To CType(sqlDataQuery.Length / 6 - 1, Integer)
+            For i As Integer = 0 To sqlDataQuery.Length / 6 - 1
                 For c As Integer = 0 To 5
 
                     ' The sixth column (ProdCode) goes to the prodCode row, since row 5 holds the
@@ -469,7 +469,7 @@ Partial Public Class mainForm
                 Next
 
                 ' Only items with both face and eye shots known add to the device target.
-                If CDbl(prodArray(itemCode.face, i)) <> -1 And CDbl(prodArray(itemCode.eye, i)) <> -1 Then
+                If prodArray(itemCode.face, i) <> -1 And prodArray(itemCode.eye, i) <> -1 Then
                     targetDeviceCount += prodArray(itemCode.count, i)
                 End If
 

@@ -158,10 +158,10 @@ Partial Public Class mainForm
         Else
             For i As Integer = 0 To sqlDataQuery.Length - 1
                 ' A column that reads back as "0" is stored as SQL NULL instead of the text 0.
-                If sqlDataQuery(i).ToString = "0" Then
+                If sqlDataQuery(i) = "0" Then
                     defaultData(i) = "NULL"
                 Else
-                    defaultData(i) = "'" & sqlText(sqlDataQuery(i).ToString) & "'"
+                    defaultData(i) = "'" & sqlText(sqlDataQuery(i)) & "'"
                 End If
             Next i
             Return True

@@ -252,7 +252,7 @@ Partial Public Class mainForm
         '이미 완료된 세트 수를 작업 수량으로 (모두 완료된 전표는 PKCodeCheck에서 거부됨)
         MasWorkCheck()
         For i As Integer = 0 To prodArray.GetLength(1) - 1
-            prodArray(itemCode.type, i) = If(CDbl(prodArray(itemCode.face, i)) = -1 And CDbl(prodArray(itemCode.eye, i)) = -1, 1, 0)
+            prodArray(itemCode.type, i) = If(prodArray(itemCode.face, i) = -1 And prodArray(itemCode.eye, i) = -1, 1, 0)
             txbArrayList(i, 2).Text = prodArray(itemCode.chkCount, i)
         Next
         tgtFullCount = 0
