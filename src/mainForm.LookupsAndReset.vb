@@ -11,13 +11,6 @@ Imports MySql.Data.MySqlClient
 Partial Public Class mainForm
     Inherits System.Windows.Forms.Form
 
-    'SQL 문자열 값 이스케이프
-    Private Function sqlValue(ByVal value As String) As String
-        ' Null becomes an empty string before escaping. The result is only fit for use inside a
-        ' single-quoted SQL literal, which is how every query here uses it.
-        Return MySqlHelper.EscapeString(If(value, String.Empty))
-    End Function
-
     '세트 구성 부품 확인
     Private Function serialSearch() As Boolean
         '모델 정보 확인
@@ -25,7 +18,7 @@ Partial Public Class mainForm
             '제품이 세트 일 경우
             If typeNum = 0 Then
                 '세트 코드에 대한 부품 검색
-                DBCmd = "SELECT FaceCart_SN,EyeCart_SN FROM " & mySQLAddress.applyProdDB & " WHERE Product_SN = '" & sqlValue(playCode) & "'"
+                DBCmd = "SELECT FaceCart_SN,EyeCart_SN FROM " & mySQLAddress.applyProdDB & " WHERE Product_SN = '" & sqlText(playCode) & "'"
                 If mySQLModule.DBQueryReader(DBCmd) <> 0 Then
                     ' Exactly two values means exactly one row of the two cart columns. More
                     ' values mean the product code is registered more than once.
@@ -79,19 +72,19 @@ Partial Public Class mainForm
             '세트일 때
             If type = 0 Then
                 '디바이스
-                DBCmd = "SELECT FW_VER FROM " & mySQLAddress.applyDivDB & " WHERE Product_SN = '" & sqlValue(setInfo(type)) & "'"
+                DBCmd = "SELECT FW_VER FROM " & mySQLAddress.applyDivDB & " WHERE Product_SN = '" & sqlText(setInfo(type)) & "'"
             Else
                 '카트리지
-                DBCmd = "SELECT Ct_Max_ShotCnt FROM " & mySQLAddress.applyCartDB & " WHERE Product_SN = '" & sqlValue(setInfo(type)) & "'"
+                DBCmd = "SELECT Ct_Max_ShotCnt FROM " & mySQLAddress.applyCartDB & " WHERE Product_SN = '" & sqlText(setInfo(type)) & "'"
             End If
         Else
             '세트가 아닐 때
             If TDUseCompare Then
                 'TD 사용
-                DBCmd = "SELECT Ct_Max_ShotCnt FROM " & mySQLAddress.applyCartDB & " WHERE Product_SN = '" & sqlValue(setInfo(type)) & "'"
+                DBCmd = "SELECT Ct_Max_ShotCnt FROM " & mySQLAddress.applyCartDB & " WHERE Product_SN = '" & sqlText(setInfo(type)) & "'"
             Else
                 'TD 미사용
-                DBCmd = "SELECT COUNT(Number) FROM " & mySQLAddress.applyNonTDDB & " WHERE Product_SN = '" & sqlValue(setInfo(type)) & "'"
+                DBCmd = "SELECT COUNT(Number) FROM " & mySQLAddress.applyNonTDDB & " WHERE Product_SN = '" & sqlText(setInfo(type)) & "'"
             End If
         End If
 
@@ -150,7 +143,7 @@ Partial Public Class mainForm
             ' The 11th character of the code must be a digit. A shorter code or a non-digit makes
             ' the conversion throw, which the Catch reports as a list error.
             Dim colorNum As Short = Mid(playCode, 11, 1)
-            DBCmd = "SELECT ItemCode,ProdCode,FaceShot,EyeShot FROM " & mySQLAddress.applyPlistDB & " WHERE ModelNum = '" & sqlValue(modelNum) & "' AND TypeNum = '" & sqlValue(typeNum) & "' AND ColorNum = '" & colorNum & "'"
+            DBCmd = "SELECT ItemCode,ProdCode,FaceShot,EyeShot FROM " & mySQLAddress.applyPlistDB & " WHERE ModelNum = '" & sqlText(modelNum) & "' AND TypeNum = '" & sqlText(typeNum) & "' AND ColorNum = '" & colorNum & "'"
 
             If mySQLModule.DBQueryReader(DBCmd) <> 0 Then
                 dataLeng = sqlDataQuery.Length
@@ -238,7 +231,7 @@ Partial Public Class mainForm
     Private Sub mesShotSearch()
         ' Items with no product-list entry get 0 shots here, unlike the -1 that PKCodeSearch uses.
         For i As Integer = 0 To prodArray.GetLength(1) - 1
-            DBCmd = "SELECT FaceShot,EyeShot FROM " & mySQLAddress.applyPlistDB & " WHERE ItemCode = '" & sqlValue(prodArray(itemCode.code, i)) & "'"
+            DBCmd = "SELECT FaceShot,EyeShot FROM " & mySQLAddress.applyPlistDB & " WHERE ItemCode = '" & sqlText(prodArray(itemCode.code, i)) & "'"
 
             If mySQLModule.DBQueryReader(DBCmd) <> 0 Then
                 prodArray(itemCode.face, i) = sqlDataQuery(0)
@@ -445,7 +438,7 @@ Partial Public Class mainForm
                 "ON pk.ProdCode = un.ItemCode" & " " &
                 "LEFT JOIN " & mySQLAddress.applyPlistDB & " AS pd" & " " &
                 "ON pk.ProdCode = pd.ItemCode" &
-                " WHERE pk.PKCode = '" & sqlValue(SetPKCode) & "' ORDER BY ifnull(pd.FaceShot,-1) desc"
+                " WHERE pk.PKCode = '" & sqlText(SetPKCode) & "' ORDER BY ifnull(pd.FaceShot,-1) desc"
 
         Dim pListCount As Integer
 
