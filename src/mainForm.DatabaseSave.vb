@@ -72,9 +72,8 @@ Partial Public Class mainForm
             End If
 
 
-            ' A missing serial becomes an empty string literal here, because sqlText passes
-            ' Nothing through and concatenation turns it into "". updateDBSerial writes SQL null
-            ' instead.
+            ' A missing serial becomes an empty string literal here, because sqlText turns Nothing
+            ' into "". updateDBSerial writes SQL null instead.
             DBCmd = "UPDATE " & applySalesDB & " SET `Data` = NOW(), Main_Product_SN = '" & sqlText(mainProd) & "',Main_FACE_SN = '" & sqlText(mainFace) & "',Main_EYE_SN = '" & sqlText(mainEye) & "',Pro_Face_Serial = '" &
                 sqlText(prodInSerial(prodDB.proface)) & "',Pro_Eye_Serial = '" & sqlText(prodInSerial(prodDB.proeye)) & "',Pro_Body_Serial = '" & sqlText(prodInSerial(prodDB.probody)) & "',Lux_Face_Serial = '" & sqlText(prodInSerial(prodDB.luxface)) & "',Lux_Eye_Serial = '" & sqlText(prodInSerial(prodDB.luxeye)) & "',Lux_Body_Serial = '" & sqlText(prodInSerial(prodDB.luxbody)) & 'pro,lux
                 "',MAXIMUM_SN = '" & sqlText(prodInSerial(prodDB.maximum)) & "',Alpha_Set_Serial = '" & sqlText(prodInSerial(prodDB.alphaSet)) & "',Alpha_Face_Serial = '" & sqlText(prodInSerial(prodDB.alphaFace)) & "',Alpha_Eye_Serial = '" & sqlText(prodInSerial(prodDB.alphaEye)) & "',Alpha_Body_Serial = '" & sqlText(prodInSerial(prodDB.alphaBody)) & 'set 1 face 2 eye 3 body 4

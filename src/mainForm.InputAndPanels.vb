@@ -1,8 +1,6 @@
 Partial Public Class mainForm
     Inherits System.Windows.Forms.Form
 
-    '為 Windows Form 設計工具的必要項
-
     Private Sub txbProdSN_KeyDown(sender As Object, e As KeyEventArgs) Handles txbProdSN.KeyDown
         '捕捉 Enter
         If Not chbUseBarcode.Checked Then

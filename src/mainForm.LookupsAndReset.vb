@@ -90,7 +90,7 @@ Partial Public Class mainForm
 
         returnData = mySQLModule.DBQueryScalar(DBCmd)
 
-        ' The text "False" is how DBQueryScalar's result is read as no data found.
+        ' The text "False" is DBQueryScalar's result for a query that failed.
         If returnData = "False" Then
             errorOut("등록오류")
             errorGen("샷 수에 대한 데이터가 존재하지 않습니다.")
@@ -127,8 +127,7 @@ Partial Public Class mainForm
     End Function
 
     ''' <summary>
-    ''' Returns True on failure and False on success, matching how ListSetting treats the other
-    ''' checks.
+    ''' Returns True on failure and False on success.
     ''' </summary>
     Private Function prodCodeSearch() As Boolean
         Try

@@ -301,7 +301,7 @@ Partial Public Class mainForm
                     Return True
                 End If
             Else
-                'cbkWeight 체크 false
+                'ckbWeight 체크 false
                 Return False
             End If
         Catch ex As Exception

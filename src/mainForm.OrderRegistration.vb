@@ -437,8 +437,6 @@ Partial Public Class mainForm
                 errorGen("해당 품목에 대한 데이터가 존재하지 않습니다. 바코드를 확인하여 주십시오.")
                 Return "False"
             Else
-                ' If the reader succeeds with no values, the function returns Nothing instead of
-                ' "False".
                 For i As Integer = 0 To sqlDataQuery.Length - 1
                     If comList = Nothing Then
                         comList = sqlDataQuery(i)

@@ -62,10 +62,6 @@ Partial Public Class mainForm
     Public weightResult As Integer
 
     Private modeSwitch As Boolean
-    ''' <summary>
-    ''' This counter is a Long. Assigning it to an Integer such as InputCntVal throws
-    ''' OverflowException once it exceeds 2,147,483,647.
-    ''' </summary>
     Public InputCnt As Long
     Public InputCntVal As Integer = 10
     Private countReset As Boolean
