@@ -14,7 +14,7 @@ Partial Public Class mainForm
     '세트 구성 부품 확인
     Private Function serialSearch() As Boolean
         '모델 정보 확인
-        If modelNum = 1 Or modelNum = 2 Or modelNum = 4 Then
+        If modelNum = modelList.PRO Or modelNum = modelList.LUX Or modelNum = modelList.ALPHA Then
             '제품이 세트 일 경우
             If typeNum = 0 Then
                 '세트 코드에 대한 부품 검색

@@ -20,7 +20,7 @@ Partial Public Class mainForm
         ' it is a fixed column name. Both branches must map the same model and type pairs.
         If ckbNEWDB.Checked Then
             Select Case modelNum
-                Case 1
+                Case modelList.PRO
                     TDUseCompare = True
 
                     Select Case typeNum
@@ -38,7 +38,7 @@ Partial Public Class mainForm
                             Return False
                     End Select
 
-                Case 2
+                Case modelList.LUX
                     TDUseCompare = True
 
                     Select Case typeNum
@@ -57,7 +57,7 @@ Partial Public Class mainForm
                     End Select
                 ' Types 0 and 1 both search the same column, so either kind of serial counts as a
                 ' duplicate of the other.
-                Case 3
+                Case modelList.MAXIMUM
                     TDUseCompare = True
 
                     Select Case typeNum
@@ -70,7 +70,7 @@ Partial Public Class mainForm
                             errorGen("존재하지 않는 타입 번호입니다.")
                             Return False
                     End Select
-                Case 4
+                Case modelList.ALPHA
                     TDUseCompare = True
 
                     Select Case typeNum
@@ -88,7 +88,7 @@ Partial Public Class mainForm
                             Return False
                     End Select
                 ' Only model 5 and unknown models turn TDUseCompare off.
-                Case 5
+                Case modelList.ALTO
                     TDUseCompare = False
 
                     Select Case typeNum
@@ -100,7 +100,7 @@ Partial Public Class mainForm
                             Return False
                     End Select
 
-                Case 6
+                Case modelList.EFFECT
                     TDUseCompare = True
                     Select Case typeNum
                         Case 0 '이펙트
@@ -121,7 +121,7 @@ Partial Public Class mainForm
             End Select
         Else
             Select Case modelNum
-                Case 1
+                Case modelList.PRO
                     TDUseCompare = True
 
                     Select Case typeNum
@@ -145,7 +145,7 @@ Partial Public Class mainForm
                             Return False
                     End Select
 
-                Case 2
+                Case modelList.LUX
                     TDUseCompare = True
 
                     Select Case typeNum
@@ -168,7 +168,7 @@ Partial Public Class mainForm
                             errorGen("존재하지 않는 타입 번호입니다.")
                             Return False
                     End Select
-                Case 3
+                Case modelList.MAXIMUM
                     TDUseCompare = True
 
                     Select Case typeNum
@@ -181,7 +181,7 @@ Partial Public Class mainForm
                             errorGen("존재하지 않는 타입 번호입니다.")
                             Return False
                     End Select
-                Case 4
+                Case modelList.ALPHA
                     TDUseCompare = True
 
                     Select Case typeNum
@@ -198,7 +198,7 @@ Partial Public Class mainForm
                             errorGen("존재하지 않는 타입 번호입니다.")
                             Return False
                     End Select
-                Case 5
+                Case modelList.ALTO
                     TDUseCompare = False
 
                     Select Case typeNum
@@ -209,7 +209,7 @@ Partial Public Class mainForm
                             errorGen("존재하지 않는 타입 번호입니다.")
                             Return False
                     End Select
-                Case 6
+                Case modelList.EFFECT
                     TDUseCompare = True
 
                     Select Case typeNum
@@ -463,7 +463,7 @@ Partial Public Class mainForm
                 ' Second pass. Unknown pairs, including every pair for models 5 and 6, end the
                 ' check as failed.
                 Select Case modelNum
-                    Case 1
+                    Case modelList.PRO
                         Select Case typeNum
                             Case 0
                                 runSetFace = 6000
@@ -480,7 +480,7 @@ Partial Public Class mainForm
                             Case Else
                                 Return True
                         End Select
-                    Case 2
+                    Case modelList.LUX
                         Select Case typeNum
                             Case 0
                                 runSetFace = 3000
@@ -497,7 +497,7 @@ Partial Public Class mainForm
                             Case Else
                                 Return True
                         End Select
-                    Case 3
+                    Case modelList.MAXIMUM
                         Select Case typeNum
                             Case 0
                                 runSetFace = 0
@@ -508,7 +508,7 @@ Partial Public Class mainForm
                             Case Else
                                 Return True
                         End Select
-                    Case 4
+                    Case modelList.ALPHA
                         Select Case typeNum
                             Case 0
                                 runSetFace = 20000
