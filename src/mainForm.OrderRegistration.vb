@@ -42,7 +42,7 @@ Partial Public Class mainForm
                     If setCodeUse = True Then
                         For i As Integer = 0 To prodArray.GetLength(1) - 1
                             For a As Integer = 0 To apiArray.GetLength(1) - 1
-                                If prodArray(itemCode.serialNum, i) <> Nothing And prodArray(itemCode.id, i) = apiArray(10, a) Then
+                                If prodArray(itemCode.serialNum, i) <> Nothing And prodArray(itemCode.id, i) = apiArray(itemCode.id, a) Then
                                     If apiItemReg(prodArray(itemCode.serialNum, i), i, a) = "FAIL" Then Return False
                                 End If
                             Next a
@@ -176,24 +176,24 @@ Partial Public Class mainForm
             For i As Integer = 0 To apiArray.GetLength(1) - 1
                 ' Row 7 equal to 0 means the serials in row 6 are sent. expectedOutCount goes in
                 ' unquoted, so row 2 must hold a number.
-                If apiArray(7, i) = 0 Then
+                If apiArray(itemCode.type, i) = 0 Then
                     ' The invoiceNumber field is left out only when invoiceCode holds the text
                     ' "NULL". Any other value, empty included, is sent.
                     If invoiceCode = "NULL" Then
-                        putContent = "{""expectedOutCount"":" & apiArray(2, i) & "," & """serialNumber"":""" & apiArray(6, i) & """}"
+                        putContent = "{""expectedOutCount"":" & apiArray(itemCode.count, i) & "," & """serialNumber"":""" & apiArray(itemCode.serialNum, i) & """}"
                     Else
-                        putContent = "{""expectedOutCount"":" & apiArray(2, i) & "," & """serialNumber"":""" & apiArray(6, i) & """,""invoiceNumber"":""" & invoiceCode & """}"
+                        putContent = "{""expectedOutCount"":" & apiArray(itemCode.count, i) & "," & """serialNumber"":""" & apiArray(itemCode.serialNum, i) & """,""invoiceNumber"":""" & invoiceCode & """}"
                     End If
                 Else
                     If invoiceCode = "NULL" Then
-                        putContent = "{""expectedOutCount"":" & apiArray(2, i) & "}"
+                        putContent = "{""expectedOutCount"":" & apiArray(itemCode.count, i) & "}"
                     Else
-                        putContent = "{""expectedOutCount"":" & apiArray(2, i) & ",""invoiceNumber"":""" & invoiceCode & """}"
+                        putContent = "{""expectedOutCount"":" & apiArray(itemCode.count, i) & ",""invoiceNumber"":""" & invoiceCode & """}"
                     End If
                 End If
                 ' Only a result of "-1" counts as failure. The loop stops at the first failure,
                 ' and the earlier PUTs have already been sent.
-                apiResult = apiRequest_PUT(putContent, apiArray(10, i))
+                apiResult = apiRequest_PUT(putContent, apiArray(itemCode.id, i))
                 If apiResult = "-1" Then
                     errorOut("MES오류")
                     errorGen("MES에 해당 데이터가 존재하지 않습니다. 확인하여 주십시오.")
@@ -233,26 +233,26 @@ Partial Public Class mainForm
                 ' setNum is fixed from the original string and is not recounted as serStr is
                 ' shortened inside the loop.
                 Dim setNum As Short = UBound(Split(serStr, "/", -1), 1)
-                apiArray(7, apiNum) = 0
+                apiArray(itemCode.type, apiNum) = 0
                 ' Worked example: serStr "A/B/C" with a count of 2 in row 2 gives setNum 2. "A"
                 ' and "B" are appended to row 6 and "C" is returned as the leftover. If the count
                 ' is larger than the number of pieces, Mid gets a length of -1 and the function
                 ' returns "FAIL".
-                For i As Double = 0 To apiArray(2, apiNum) - 1
+                For i As Double = 0 To apiArray(itemCode.count, apiNum) - 1
                     If i = setNum Then
-                        If apiArray(6, apiNum) = String.Empty Then
-                            apiArray(6, apiNum) = serStr
+                        If apiArray(itemCode.serialNum, apiNum) = String.Empty Then
+                            apiArray(itemCode.serialNum, apiNum) = serStr
                         Else
-                            apiArray(6, apiNum) = apiArray(6, apiNum) & "/" & serStr
+                            apiArray(itemCode.serialNum, apiNum) = apiArray(itemCode.serialNum, apiNum) & "/" & serStr
                         End If
                     Else
                         Dim chkSet As String
                         chkSet = Mid(serStr, 1, InStr(serStr, "/") - 1)
                         serStr = Mid(serStr, InStr(serStr, "/") + 1, serStr.Length)
-                        If apiArray(6, apiNum) = String.Empty Then
-                            apiArray(6, apiNum) = chkSet
+                        If apiArray(itemCode.serialNum, apiNum) = String.Empty Then
+                            apiArray(itemCode.serialNum, apiNum) = chkSet
                         Else
-                            apiArray(6, apiNum) = apiArray(6, apiNum) & "/" & chkSet
+                            apiArray(itemCode.serialNum, apiNum) = apiArray(itemCode.serialNum, apiNum) & "/" & chkSet
                         End If
                     End If
                 Next i
